@@ -1,0 +1,4 @@
+Partial Class frmSelrodexProfile
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,6 @@
+Imports SButton
+
+Partial Class frmSelrodexProfile
+    Inherits System.Windows.Forms.Form
+
+End Class
