@@ -30,6 +30,9 @@ Public Class SelrodexBusinessClient
     Public ReadOnly Property Support As Global.Selrodex.Business.Client.Support.SupportClient
     Public ReadOnly Property Taxes As Global.Selrodex.Business.Client.Taxes.TaxesClient
     Public ReadOnly Property Feedback As Global.Selrodex.Business.Client.Feedback.FeedbackClient
+    Public ReadOnly Property Ai As Global.Selrodex.Business.Client.Ai.AiClient
+    Public ReadOnly Property Products As Global.Selrodex.Business.Client.Products.ProductsClient
+    Public ReadOnly Property DataImports As Global.Selrodex.Business.Client.DataImports.DataImportsClient
 
     ' -----------------------------------------------------------------
     ' Shared ApiClient. Disposed on facade dispose.
@@ -75,6 +78,9 @@ Public Class SelrodexBusinessClient
         _Support = New Global.Selrodex.Business.Client.Support.SupportClient(_api)
         _Taxes = New Global.Selrodex.Business.Client.Taxes.TaxesClient(_api)
         _Feedback = New Global.Selrodex.Business.Client.Feedback.FeedbackClient(_api)
+        _Ai = New Global.Selrodex.Business.Client.Ai.AiClient(_api)
+        _Products = New Global.Selrodex.Business.Client.Products.ProductsClient(_api)
+        _DataImports = New Global.Selrodex.Business.Client.DataImports.DataImportsClient(_api)
     End Sub
 
     Public ReadOnly Property IsAuthenticated As Boolean
