@@ -274,8 +274,8 @@ Partial Public Class StandInServer
             gen("_assets") = New JObject From {{"image-0", Png(source)}}
         Else
             If r.Is("POST", "ai", "generations", "relief") Then
-                Dim from = Find(r, "ai-generations", r.S("sourceGenerationPublicId"))
-                Dim key = "image-" & r.Body.Value(Of Integer)("imageIndex")
+                Dim from = Find(r, "ai-generations", r.S("source_generation_public_id"))
+                Dim key = "image-" & r.Body.Value(Of Integer)("image_index")
                 If from("_assets")?(key) Is Nothing Then Throw NotFound()
                 source = New Bitmap(New MemoryStream(Convert.FromBase64String(from("_assets")(key).ToString())))
             ElseIf r.Is("POST", "ai", "generations", "relief", "upload") AndAlso r.FileBytes IsNot Nothing Then

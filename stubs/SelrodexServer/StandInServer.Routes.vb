@@ -22,7 +22,7 @@ Partial Public Class StandInServer
 
     ''' <summary>Query name → record field, where they differ.</summary>
     Private Shared ReadOnly Filters As New Dictionary(Of String, String) From {
-        {"supplier", "supplier_public_id"}, {"material_type", "material_type_slug"}, {"job", "job_public_id"},
+        {"supplier", "supplier_public_id"}, {"client", "client_public_id"}, {"material_type", "material_type_slug"}, {"job", "job_public_id"},
         {"country", "location_country"}, {"region", "location_region"}, {"item_type", "item_type"},
         {"category", "category"}, {"status", "status"}}
 
@@ -122,6 +122,8 @@ Partial Public Class StandInServer
         Dim rows = Mine(r, key)
         If r.Q("include_archived") <> "true" Then rows = rows.Where(Function(o) IsNull(o("archived_at")))
         If key = "inventory/items" AndAlso r.Q("include_offcuts") <> "true" Then rows = rows.Where(Function(o) Not o.Value(Of Boolean)("is_offcut"))
+        If key = "jobs" AndAlso r.Q("include_completed") <> "true" Then rows = rows.Where(Function(o) o.Value(Of String)("status") <> "completed")
+        If key = "jobs" AndAlso r.Q("include_cancelled") <> "true" Then rows = rows.Where(Function(o) o.Value(Of String)("status") <> "cancelled")
         If r.Q("low_stock_only") = "true" Then rows = rows.Where(Function(o) Not IsNull(o("qty_reorder_at")) AndAlso o.Value(Of Decimal)("qty_on_hand") <= o.Value(Of Decimal)("qty_reorder_at"))
         Return Filter(r, rows)
     End Function

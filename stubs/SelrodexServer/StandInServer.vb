@@ -237,10 +237,11 @@ Partial Public Class StandInServer
         Return o
     End Function
 
-    ''' <summary>The record without the stand-in's own fields (those starting with "_").</summary>
+    ''' <summary>The record without the stand-in's own fields (those starting with "_") and without
+    ''' empty ones, so that the reader keeps its defaults for them.</summary>
     Private Shared Function View(o As JObject) As JObject
         Dim c = CType(o.DeepClone(), JObject)
-        For Each p In c.Descendants().OfType(Of JProperty)().Where(Function(x) x.Name.StartsWith("_")).ToList()
+        For Each p In c.Descendants().OfType(Of JProperty)().Where(Function(x) x.Name.StartsWith("_") OrElse x.Value.Type = JTokenType.Null).ToList()
             p.Remove()
         Next
         Return c

@@ -1,0 +1,26 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports Selrodex.Business.Client
+
+''' <summary>One stand-in server for all tests, on a free port of this machine.</summary>
+Friend Module StandIn
+    Friend ReadOnly Server As SelrodexServer.StandInServer
+    Friend ReadOnly BaseUri As Uri
+
+    Sub New()
+        Dim probe As New TcpListener(IPAddress.Loopback, 0)
+        probe.Start()
+        Dim port = CType(probe.LocalEndpoint, IPEndPoint).Port
+        probe.Stop()
+        Server = New SelrodexServer.StandInServer(port)
+        Server.Start()
+        BaseUri = New Uri($"http://127.0.0.1:{port}/")
+    End Sub
+
+    ''' <summary>A client signed up as a new account of its own organization.</summary>
+    Friend Async Function SignedUpAsync(Optional name As String = "Tester") As Task(Of SelrodexBusinessClient)
+        Dim client As New SelrodexBusinessClient(BaseUri, New Auth.InMemoryTokenStore())
+        Await client.Auth.SignUpAsync($"{Guid.NewGuid():N}@example.test", "password1", name)
+        Return client
+    End Function
+End Module
