@@ -6,6 +6,7 @@ Partial Public Class frmSelrodexProfile
 
     ' Wraps a job status action in a busy guard. Errors are shown in the
     ' status strip.
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Function JobStatusTransition(action As Func(Of Task), busyMsg As String) As Task
         ' With no client or no selected job this is a no-op and never enters the busy state.
         If _client Is Nothing OrElse _selectedJob Is Nothing Then Return
@@ -29,7 +30,9 @@ Partial Public Class frmSelrodexProfile
             WithBusy(False, Nothing)
         End Try
     End Function
+    #End If
 
+    #If REPEAT Then ' another version of these members is built (README)
     ' Sends the user's feedback, with any attached files, through the client lib.
     Private Async Sub cmdFeedbackSubmit_Click(sender As Object, e As EventArgs) Handles cmdFeedbackSubmit.Click
         Dim subject = txtFeedbackSubject.Text.Trim()
@@ -79,8 +82,10 @@ Partial Public Class frmSelrodexProfile
             cmdFeedbackSubmit.Enabled = True
         End Try
     End Sub
+    #End If
 
     ' Dispatch on the currently-selected tab to refresh its data.
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Function LoadCurrentTabAsync() As Task
         ' A tab not listed here loads nothing.
         If tabs.SelectedTab Is tabAccount Then
@@ -108,8 +113,10 @@ Partial Public Class frmSelrodexProfile
             RefreshFeedbackCaptureButtons()
         End If
     End Function
+    #End If
 
     ' "Resend verification" button. Routes through Auth.ResendVerificationAsync.
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub cmdResendVerify_Click(sender As Object, e As EventArgs) Handles cmdResendVerify.Click
         If _client Is Nothing OrElse Not _client.IsAuthenticated Then Exit Sub
         cmdResendVerify.Enabled = False
@@ -134,5 +141,6 @@ Partial Public Class frmSelrodexProfile
             cmdResendVerify.Enabled = True
         End Try
     End Sub
+    #End If
 
 End Class

@@ -143,6 +143,7 @@ Partial Public Class frmSelrodexProfile
     ' ----------------------------------------------------------------
 #Region "Role change"
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub cmdMemberApplyRole_Click(sender As Object, e As EventArgs) Handles cmdMemberApplyRole.Click
         If _client Is Nothing OrElse _selectedTeamMember Is Nothing Then Return
         ' The member is copied to a local before any await, so the call and its message stay on
@@ -174,6 +175,7 @@ Partial Public Class frmSelrodexProfile
             cmdMemberApplyRole.Enabled = True
         End Try
     End Sub
+    #End If
 
 #End Region
 

@@ -7,6 +7,7 @@ Partial Public Class frmSelrodexProfile
 
 #Region "Account tab"
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub cmdRefreshAccount_Click(sender As Object, e As EventArgs) Handles cmdRefreshAccount.Click
         ' Nothing happens while signed out, and no message is shown.
         If _client Is Nothing OrElse Not _client.IsAuthenticated Then Return
@@ -95,6 +96,7 @@ Partial Public Class frmSelrodexProfile
             lblCreditsStatus.Text = "Could not reach the SELRODEX account service: " & ex.Message
         End Try
     End Function
+    #End If
 
     Private Async Sub cmdSignOut_Click(sender As Object, e As EventArgs) Handles cmdSignOut.Click
         ' Sign-out needs a client but not an active session.
@@ -125,9 +127,11 @@ Partial Public Class frmSelrodexProfile
 
 #Region "My quotes tab"
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub cmdRefreshQuotes_Click(sender As Object, e As EventArgs) Handles cmdRefreshQuotes.Click
         Await ReloadRequestsAsync()
     End Sub
+    #End If
 
     Private Async Sub cmdDeleteRequest_Click(sender As Object, e As EventArgs) Handles cmdDeleteRequest.Click
         If lstRequests.SelectedItems.Count = 0 Then
@@ -219,6 +223,7 @@ Partial Public Class frmSelrodexProfile
         Await ReloadRequestsAsync()
     End Sub
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Function ReloadRequestsAsync() As Task
         If _client Is Nothing Then Return
 
@@ -255,6 +260,7 @@ Partial Public Class frmSelrodexProfile
             WithBusy(False, Nothing)
         End Try
     End Function
+    #End If
 
 #End Region
 

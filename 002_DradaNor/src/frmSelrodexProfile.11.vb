@@ -16,6 +16,7 @@ Partial Public Class frmSelrodexProfile
 
    ' ---- Team management ----
 
+   #If REPEAT Then ' another version of these members is built (README)
    Private Async Sub cmdMemberRemove_Click(sender As Object, e As EventArgs) Handles cmdMemberRemove.Click
       If _client Is Nothing OrElse _selectedTeamMember Is Nothing Then Return
       ' Copies the selection into a local, so the prompt and the removal refer to the same member
@@ -73,12 +74,14 @@ Partial Public Class frmSelrodexProfile
          cmdMemberCancelInvite.Enabled = True
       End Try
    End Sub
+   #End If
 
 
    ' =====================================================================
    '  JOBS TAB
    ' =====================================================================
 
+   #If REPEAT Then ' another version of these members is built (README)
    Private Async Sub cmdRefreshJobs_Click(sender As Object, e As EventArgs) Handles cmdRefreshJobs.Click
       Await ReloadJobsAsync()
    End Sub
@@ -90,6 +93,7 @@ Partial Public Class frmSelrodexProfile
    Private Async Sub chkJobsShowCancelled_CheckedChanged(sender As Object, e As EventArgs) Handles chkJobsShowCancelled.CheckedChanged
       Await ReloadJobsAsync()
    End Sub
+   #End If
 
    Private Async Function ReloadJobsAsync() As Task
       If _client Is Nothing Then Return

@@ -3,9 +3,11 @@ Imports Selrodex.Business.Client.Models
 Partial Public Class frmSelrodexProfile
     Inherits Form
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub cmdRefreshBrowse_Click(sender As Object, e As EventArgs) Handles cmdRefreshBrowse.Click
         Await ReloadBrowseAsync()
     End Sub
+    #End If
 
     Private Async Function ReloadBrowseAsync() As Task
         ' With no client this returns quietly, without touching the busy state.
@@ -67,6 +69,7 @@ Partial Public Class frmSelrodexProfile
         End Try
     End Function
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub cmdRefreshBids_Click(sender As Object, e As EventArgs) Handles cmdRefreshBids.Click
         Await ReloadMyBidsAsync()
     End Sub
@@ -103,12 +106,15 @@ Partial Public Class frmSelrodexProfile
     Private Async Sub cmdRefreshClients_Click(sender As Object, e As EventArgs) Handles cmdRefreshClients.Click
         Await ReloadClientsAsync()
     End Sub
+    #End If
 
     ' ── Clients tab (SELRODEX sales pipeline) ─────────────────────────
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub chkClientsShowArchived_CheckedChanged(sender As Object, e As EventArgs) Handles chkClientsShowArchived.CheckedChanged
         ' Toggling the archived filter reloads the list straight away.
         Await ReloadClientsAsync()
     End Sub
+    #End If
 
 End Class

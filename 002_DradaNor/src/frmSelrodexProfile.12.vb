@@ -21,6 +21,7 @@ Partial Public Class frmSelrodexProfile
         Await LoadJobFilesAsync(j)
     End Sub
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Function LoadJobFilesAsync(j As JobDto) As Task
         ClearJobFiles()
         ' A missing job, client or public id returns right after ClearJobFiles, so no request is
@@ -49,6 +50,7 @@ Partial Public Class frmSelrodexProfile
         lstJobFiles.EndUpdate()
         cmdJobFileOpenFolder.Enabled = (_jobFiles IsNot Nothing AndAlso _jobFiles.Count > 0)
     End Function
+    #End If
 
     Private Async Function EnsureJobFileCachedAsync(f As QuoteFileDto) As Task(Of String)
         Dim dir = JobCacheDir()
@@ -90,9 +92,11 @@ Partial Public Class frmSelrodexProfile
         Await OpenSelectedJobFileAsync()
     End Sub
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub lstJobFiles_DoubleClick(sender As Object, e As EventArgs) Handles lstJobFiles.DoubleClick
         Await OpenSelectedJobFileAsync()
     End Sub
+    #End If
 
     ''' <summary>
     ''' The Open button and double-click both use this routine: the file is cached first and then

@@ -14,6 +14,7 @@ Partial Public Class frmSelrodexProfile
     ' Jobs tab. Split out for maintainability; Partial Class keeps every
     ' existing call site compiling without modification.
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub cmdJobSave_Click(sender As Object, e As EventArgs) Handles cmdJobSave.Click
         ' With no client connected, nothing can be sent, so the click is ignored without any
         ' message.
@@ -120,10 +121,12 @@ Partial Public Class frmSelrodexProfile
             cmdJobClone.Enabled = True
         End Try
     End Sub
+    #End If
 
     ' Each status button shares the same shape: guard _selectedJob, flag busy
     ' via WithBusy, call the matching SDK method, refresh the list, reselect
     ' the same row.
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub cmdJobComplete_Click(sender As Object, e As EventArgs) Handles cmdJobComplete.Click
         ' The lambda reads _selectedJob only when JobStatusTransition invokes it, after its guard,
         ' so a missing selection returns before any dereference.
@@ -137,6 +140,7 @@ Partial Public Class frmSelrodexProfile
     Private Async Sub cmdJobCancel_Click(sender As Object, e As EventArgs) Handles cmdJobCancel.Click
         Await JobStatusTransition(Function() _client.Jobs.CancelAsync(_selectedJob.PublicId), "Cancelling...")
     End Sub
+    #End If
 
     Private Async Function JobStatusTransition(action As Func(Of Task), busyMsg As String) As Task
         If _client Is Nothing OrElse _selectedJob Is Nothing Then Return

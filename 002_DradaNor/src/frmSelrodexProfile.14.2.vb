@@ -11,6 +11,7 @@ Partial Public Class frmSelrodexProfile
     '  CLIENT EDITS
     ' =============================================================================================
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub cmdClientRestore_Click(sender As Object, e As EventArgs) Handles cmdClientRestore.Click
         ' Restore the selected client, then reload the list and reselect it.
         If _client Is Nothing OrElse _selectedClient Is Nothing Then Return
@@ -39,11 +40,13 @@ Partial Public Class frmSelrodexProfile
             Me.cmdClientRestore.Enabled = True
         End Try
     End Sub
+    #End If
 
     ' =============================================================================================
     '  STOCK TAB
     ' =============================================================================================
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub cmdRefreshStock_Click(sender As Object, e As EventArgs) Handles cmdRefreshStock.Click
         Await ReloadStockAsync()
     End Sub
@@ -119,5 +122,6 @@ Partial Public Class frmSelrodexProfile
             WithBusy(False, Nothing)
         End Try
     End Function
+    #End If
 
 End Class

@@ -5,6 +5,7 @@ Imports Selrodex.Business.Client.Models
 Partial Public Class frmSelrodexProfile
     Inherits Form
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub cmdStockSave_Click(sender As Object, e As EventArgs) Handles cmdStockSave.Click
         If _client Is Nothing Then Return
         Dim name = If(txtStockName.Text, "").Trim()
@@ -64,6 +65,7 @@ Partial Public Class frmSelrodexProfile
             CType(cmdStockSave, Control).Enabled = True
         End Try
     End Sub
+    #End If
 
     Private Async Sub cmdStockArchive_Click(sender As Object, e As EventArgs) Handles cmdStockArchive.Click
         If _client Is Nothing OrElse _selectedStock Is Nothing Then Return
@@ -95,6 +97,7 @@ Partial Public Class frmSelrodexProfile
         End Try
     End Sub
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub cmdStockRestore_Click(sender As Object, e As EventArgs) Handles cmdStockRestore.Click
         If _client Is Nothing OrElse _selectedStock Is Nothing Then Return
         ' Copy the id before awaiting, because the reload can replace _selectedStock.
@@ -117,9 +120,11 @@ Partial Public Class frmSelrodexProfile
             CType(cmdStockRestore, Control).Enabled = True
         End Try
     End Sub
+    #End If
 
     ' ── Suppliers ─────────────────────
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub cmdRefreshSuppliers_Click(sender As Object, e As EventArgs) Handles cmdRefreshSuppliers.Click
         Await ReloadSuppliersAsync()
     End Sub
@@ -130,4 +135,5 @@ Partial Public Class frmSelrodexProfile
     Private Async Sub chkSuppliersShowArchived_CheckedChanged(sender As Object, e As EventArgs) Handles chkSuppliersShowArchived.CheckedChanged
         Await ReloadSuppliersAsync()
     End Sub
+    #End If
 End Class

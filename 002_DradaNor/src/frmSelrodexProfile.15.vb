@@ -175,6 +175,7 @@ Partial Public Class frmSelrodexProfile
         End Try
     End Function
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub cmdSignOut_Click(sender As Object, e As EventArgs) Handles cmdSignOut.Click
         ' Without a client the button does nothing and no prompt is shown.
         If _client Is Nothing Then Return
@@ -196,6 +197,7 @@ Partial Public Class frmSelrodexProfile
             WithBusy(False, Nothing)
         End Try
     End Sub
+    #End If
 
     ''' <summary>
     ''' Runs the same request-list reload that follows a successful cancel.
@@ -209,6 +211,7 @@ Partial Public Class frmSelrodexProfile
     ' shops to bid (so we let the user cancel); requests already awarded
     ' to a shop can only be opened in the browser.
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub cmdDeleteRequest_Click(sender As Object, e As EventArgs) _
         Handles cmdDeleteRequest.Click
         ' Only the first selected item is used, even if several are selected.
@@ -271,5 +274,6 @@ Partial Public Class frmSelrodexProfile
                 OpenRequestInBrowser(rawId)
         End Select
     End Sub
+    #End If
 
 End Class

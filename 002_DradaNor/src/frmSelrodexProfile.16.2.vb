@@ -9,6 +9,7 @@ Partial Public Class frmSelrodexProfile
     '  Suppliers tab
     ' --------------------------------------------------------------------
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Function ReloadSuppliersAsync() As Task
         If _client Is Nothing Then Return
         WithBusy(True, "Loading suppliers...")
@@ -146,5 +147,6 @@ Partial Public Class frmSelrodexProfile
             cmdSupplierRestore.Enabled = True
         End Try
     End Sub
+    #End If
 
 End Class

@@ -62,6 +62,7 @@ Partial Public Class frmSelrodexProfile
         Await ReloadBrowseAsync()
     End Sub
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Function ReloadBrowseAsync() As Task
         If _client Is Nothing Then Return
         WithBusy(True, "Loading marketplace...")
@@ -107,6 +108,7 @@ Partial Public Class frmSelrodexProfile
             WithBusy(False)
         End Try
     End Function
+    #End If
 
     Private Async Sub cmdRefreshBids_Click(sender As Object, e As EventArgs) Handles cmdRefreshBids.Click
         Await ReloadMyBidsAsync()

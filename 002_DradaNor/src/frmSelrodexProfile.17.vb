@@ -12,6 +12,7 @@ Partial Public Class frmSelrodexProfile
 
 #Region " Clients editor "
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Function ReloadClientsAsync() As Task
         If _client Is Nothing Then Return
         WithBusy(True, "Loading clients...")
@@ -189,6 +190,7 @@ Partial Public Class frmSelrodexProfile
             CType(cmdClientArchive, Control).Enabled = True
         End Try
     End Sub
+    #End If
 
 #End Region
 

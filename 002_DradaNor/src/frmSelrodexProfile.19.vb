@@ -110,6 +110,7 @@ Partial Public Class frmSelrodexProfile
         End Try
     End Sub
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub cmdStockArchive_Click(sender As Object, e As EventArgs) Handles cmdStockArchive.Click
         If _client Is Nothing OrElse _selectedStock Is Nothing Then Exit Sub
         ' Any answer other than Yes leaves the item untouched.
@@ -137,6 +138,7 @@ Partial Public Class frmSelrodexProfile
             cmdStockArchive.Enabled = True
         End Try
     End Sub
+    #End If
 
     Private Async Sub cmdStockRestore_Click(sender As Object, e As EventArgs) Handles cmdStockRestore.Click
         If _client Is Nothing OrElse _selectedStock Is Nothing Then Exit Sub

@@ -4,6 +4,7 @@ Imports Selrodex.Business.Client.Models
 Partial Public Class frmSelrodexProfile
 	Inherits Form
 
+	#If REPEAT Then ' another version of these members is built (README)
 	''' <summary>
 	''' Every browser link is this origin plus a path that starts with "/", so the origin takes no
 	''' trailing slash.
@@ -39,6 +40,7 @@ Partial Public Class frmSelrodexProfile
 		Catch
 		End Try
 	End Sub
+	#End If
 
 	''' <summary>
 	''' The bridge may raise this off the UI thread, so the refresh is marshalled with BeginInvoke.
@@ -124,6 +126,7 @@ Partial Public Class frmSelrodexProfile
 		End If
 	End Sub
 
+	#If REPEAT Then ' another version of these members is built (README)
 	Private Sub ApplyPreselectTab()
 		If String.IsNullOrEmpty(PreselectTab) Then Return
 		For Each page As TabPage In tabs.TabPages
@@ -188,6 +191,7 @@ Partial Public Class frmSelrodexProfile
 			dlg.ShowDialog(Me)
 		End Using
 	End Sub
+	#End If
 
 	Private Sub cmdSettings_Click(sender As Object, e As EventArgs) Handles cmdSettings.Click
 		If _client IsNot Nothing Then
@@ -200,6 +204,7 @@ Partial Public Class frmSelrodexProfile
 		End If
 	End Sub
 
+	#If REPEAT Then ' another version of these members is built (README)
 	Private Sub cmdOpenInBrowser_Click(sender As Object, e As EventArgs) Handles cmdOpenInBrowser.Click
 		Try
 			Process.Start(WebOrigin & "/marketplace?tab=mine")
@@ -264,6 +269,7 @@ Partial Public Class frmSelrodexProfile
 	Private Sub lstMyBids_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles lstMyBids.MouseDoubleClick
 		OpenSelectedRequest(lstMyBids)
 	End Sub
+	#End If
 
 	Private Sub OpenSelectedRequest(list As ListView)
 		If list.SelectedItems.Count = 0 Then Return
@@ -296,6 +302,7 @@ Partial Public Class frmSelrodexProfile
 		End If
 	End Function
 
+	#If REPEAT Then ' another version of these members is built (README)
 	''' <summary>
 	''' Amounts are in cents. For example, 12345 with "NZD" gives "123.45 NZD", and a missing
 	''' currency gives AUD.
@@ -303,6 +310,7 @@ Partial Public Class frmSelrodexProfile
 	Private Shared Function FormatMoney(cents As Long, currency As String) As String
 		Return String.Format("{0:0.00} {1}", cents / 100, If(String.IsNullOrEmpty(currency), "AUD", currency))
 	End Function
+	#End If
 
 	''' <summary>
 	''' Whole quantities print without decimals: 3.0 gives "3" and 2.5 gives "2.5". A whole value
@@ -333,6 +341,7 @@ Partial Public Class frmSelrodexProfile
 		End Select
 	End Function
 
+	#If REPEAT Then ' another version of these members is built (README)
 	Private Sub cmdClientsOpenInBrowser_Click(sender As Object, e As EventArgs) Handles cmdClientsOpenInBrowser.Click
 		Try
 			Process.Start(WebOrigin & "/clients")
@@ -368,6 +377,7 @@ Partial Public Class frmSelrodexProfile
 		BindClientToForm(Nothing)
 		txtClientName.Focus()
 	End Sub
+	#End If
 
 	Private Sub BindClientToForm(c As ClientDto)
 		_selectedClient = c
@@ -440,6 +450,7 @@ Partial Public Class frmSelrodexProfile
 		End Try
 	End Sub
 
+	#If REPEAT Then ' another version of these members is built (README)
 	Private Sub SelectClientByPublicId(publicId As String)
 		If String.IsNullOrEmpty(publicId) Then Return
 		For Each item As ListViewItem In lstClients.Items
@@ -451,6 +462,7 @@ Partial Public Class frmSelrodexProfile
 			End If
 		Next
 	End Sub
+	#End If
 
 	''' <summary>
 	''' Whitespace-only input becomes Nothing and anything else is trimmed. For example, "  Acme "
@@ -463,6 +475,7 @@ Partial Public Class frmSelrodexProfile
 		Return s.Trim()
 	End Function
 
+	#If REPEAT Then ' another version of these members is built (README)
 	Private Sub PopulateMaterialTypesCombo()
 		cboStockMaterial.BeginUpdate()
 		cboStockMaterial.Items.Clear()
@@ -556,6 +569,7 @@ Partial Public Class frmSelrodexProfile
 		cmdStockArchive.Visible = Not isArchived
 		cmdStockRestore.Visible = isArchived
 	End Sub
+	#End If
 
 	Private Sub SelectMaterialInCombo(slug As String)
 		For i As Integer = 0 To cboStockMaterial.Items.Count - 1
@@ -570,6 +584,7 @@ Partial Public Class frmSelrodexProfile
 		End If
 	End Sub
 
+	#If REPEAT Then ' another version of these members is built (README)
 	Private Sub SelectItemTypeInCombo(value As String)
 		' An item type that is not in the list falls back to the first entry.
 		Dim idx As Integer = cboStockItemType.FindStringExact(If(value, "material"))
@@ -585,6 +600,7 @@ Partial Public Class frmSelrodexProfile
 		' A unit that is not in the list is kept as combo text rather than replaced by "ea".
 		cboStockUnit.Text = If(value, "ea")
 	End Sub
+	#End If
 
 	Private Sub SelectStockSupplierInCombo(publicId As String)
 		For i As Integer = 0 To cboStockSupplier.Items.Count - 1
@@ -599,6 +615,7 @@ Partial Public Class frmSelrodexProfile
 		End If
 	End Sub
 
+	#If REPEAT Then ' another version of these members is built (README)
 	Private Sub SelectStockByPublicId(publicId As String)
 		If String.IsNullOrEmpty(publicId) Then Return
 		For Each item As ListViewItem In lstStock.Items
@@ -618,12 +635,15 @@ Partial Public Class frmSelrodexProfile
 		End If
 		BindSupplierToForm(TryCast(lstSuppliers.SelectedItems(0).Tag, SupplierDto))
 	End Sub
+	#End If
 
 	' + New supplier -> blank form, focus name.
+	#If REPEAT Then ' another version of these members is built (README)
 	Private Sub cmdAddSupplier_Click(sender As Object, e As EventArgs) Handles cmdAddSupplier.Click
 		lstSuppliers.SelectedItems.Clear()
 		BindSupplierToForm(Nothing)
 		txtSupName.Focus()
 	End Sub
+	#End If
 
 End Class

@@ -58,6 +58,7 @@ Partial Public Class frmSelrodexProfile
     ' Dispatches an AccountChanged event back onto the UI thread and refreshes the
     ' pinned Job notifications card. AccountChanged can fire from a background
     ' thread, so InvokeRequired may be true here.
+    #If REPEAT Then ' another version of these members is built (README)
     Private Sub OnBridgeAccountChanged(sender As Object, e As System.EventArgs)
         If Me.IsDisposed Then Return
         ' BeginInvoke queues the refresh and returns at once, so the background thread that raised
@@ -72,10 +73,12 @@ Partial Public Class frmSelrodexProfile
             RefreshJobNotificationsCard()
         End If
     End Sub
+    #End If
 
     ' Populates the pinned "Job notifications" card on the profile dialog from the
     ' bridge's upcoming jobs. Overdue jobs and jobs whose reminder is due are highlighted
     ' and counted as needing attention; at most 10 rows are shown.
+    #If REPEAT Then ' another version of these members is built (README)
     Private Sub RefreshJobNotificationsCard()
         ' An empty or missing job list hides the whole card rather than showing an empty list.
         Dim upcoming = SelrodexBusinessIntegrationBridge.GetUpcomingJobs()
@@ -133,9 +136,11 @@ Partial Public Class frmSelrodexProfile
         End If
         grpJobNotifications.Visible = True
     End Sub
+    #End If
 
     ' "More" link on the notifications card. Jumps to the Jobs tab; if one of our rows
     ' is selected we also propagate that job's PublicId so the same job gets selected.
+    #If REPEAT Then ' another version of these members is built (README)
     Private Sub lnkGotoJobs_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkGotoJobs.LinkClicked
         Dim jobToJumpTo As String = Nothing
         If lstJobNotifications.SelectedItems.Count > 0 Then
@@ -151,6 +156,7 @@ Partial Public Class frmSelrodexProfile
             BeginInvoke(New Action(Sub() SelectJobByPublicId(jobToJumpTo)))
         End If
     End Sub
+    #End If
 
     ' Selects the tab whose Name matches PreselectTab (case-insensitive), if any.
     Private Sub ApplyPreselectTab()
@@ -299,6 +305,7 @@ Partial Public Class frmSelrodexProfile
         End Using
     End Sub
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Sub cmdSettings_Click(sender As Object, e As EventArgs) Handles cmdSettings.Click
         ' The dialog needs the live client. If the form was opened without a
         ' client (designer-only), bail silently.
@@ -310,6 +317,7 @@ Partial Public Class frmSelrodexProfile
         ' Drop the tax cache so it gets reloaded with the saved settings.
         _clientTaxesCache = Nothing
     End Sub
+    #End If
 
     Private Sub cmdOpenInBrowser_Click(sender As Object, e As EventArgs) Handles cmdOpenInBrowser.Click
         Try
@@ -409,6 +417,7 @@ Partial Public Class frmSelrodexProfile
     Private Sub lstMyBids_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles lstMyBids.MouseDoubleClick
         OpenSelectedRequest(lstMyBids)
     End Sub
+    #If REPEAT Then ' another version of these members is built (README)
     ''' <summary>
     ''' Shared by both marketplace lists; the only requirement is that each row's Tag is the
     ''' request's PublicId string.
@@ -444,6 +453,7 @@ Partial Public Class frmSelrodexProfile
             Return $"up to ${max.Value / 100.0:0} {cur}"
         End If
     End Function
+    #End If
 
     ' Formats a cent value as "x.xx ccc", defaulting the currency to AUD.
     Private Shared Function FormatMoney(cents As Long, currency As String) As String
@@ -454,14 +464,17 @@ Partial Public Class frmSelrodexProfile
 
     ' Renders a quantity without trailing ".00" so "4" shows as 4 not 4.00.
     ' Fractional values keep up to 2 dp.
+    #If REPEAT Then ' another version of these members is built (README)
     Private Shared Function FormatQty(q As Decimal) As String
         ' Whole values print with no decimals, so 4.00 gives "4". Others use "0.##", so 2.5 gives
         ' "2.5" and 1.234 rounds to "1.23".
         If q = Math.Truncate(q) Then Return CLng(q).ToString()
         Return q.ToString("0.##")
     End Function
+    #End If
 
     ' Maps a raw bid status string from the API into a display label.
+    #If REPEAT Then ' another version of these members is built (README)
     Private Shared Function PrettyBidStatus(s As String) As String
         ' The match is exact and case-sensitive, so "Accepted" or any unknown status passes
         ' through unchanged, and Nothing becomes "".
@@ -473,6 +486,7 @@ Partial Public Class frmSelrodexProfile
             Case Else : Return If(s, "")
         End Select
     End Function
+    #End If
 
     Private Sub cmdClientsOpenInBrowser_Click(sender As Object, e As EventArgs) Handles cmdClientsOpenInBrowser.Click
         ' The clients list page lives at /clients.
@@ -525,6 +539,7 @@ Partial Public Class frmSelrodexProfile
     ' state. The taxes CheckedListBox is repopulated from the cache and ticked from the
     ' client's current AppliedTaxIds. _suppressClientFormEvents is set while the fields
     ' are populated.
+    #If REPEAT Then ' another version of these members is built (README)
     Private Sub BindClientToForm(c As Selrodex.Business.Client.Models.ClientDto)
         _selectedClient = c
         ' The flag stays set while the fields are filled, and Finally clears it even if binding
@@ -596,6 +611,7 @@ Partial Public Class frmSelrodexProfile
             _suppressClientFormEvents = False
         End Try
     End Sub
+    #End If
 
     ' Selects the row for a given client PublicId; does nothing if the row isn't present.
     Private Sub SelectClientByPublicId(publicId As String)
@@ -616,11 +632,13 @@ Partial Public Class frmSelrodexProfile
 
 
     ' Empty string → null so blank inputs don't write empty strings to the wire.
+    #If REPEAT Then ' another version of these members is built (README)
     Private Shared Function NullIfBlank(s As String) As String
         ' For example, "  abc " becomes "abc", while "   " or "" becomes Nothing.
         If String.IsNullOrWhiteSpace(s) Then Return Nothing
         Return s.Trim()
     End Function
+    #End If
 
 
     ' Loads the cached MaterialType list into the combo, prefixed with a "(none)" entry.
@@ -745,6 +763,7 @@ Partial Public Class frmSelrodexProfile
 
     ' Sets the material combo to the row whose Slug matches; falls back to the first
     ' row ("(none)") if the slug isn't in the combo.
+    #If REPEAT Then ' another version of these members is built (README)
     Private Sub SelectMaterialInCombo(slug As String)
         For i As Integer = 0 To cboStockMaterial.Items.Count - 1
             Dim item = TryCast(cboStockMaterial.Items(i), StockMaterialItem)
@@ -757,6 +776,7 @@ Partial Public Class frmSelrodexProfile
         Next
         If cboStockMaterial.Items.Count > 0 Then cboStockMaterial.SelectedIndex = 0
     End Sub
+    #End If
 
 
     ' Sets the item-type combo to the matching row, falling back to the first row
@@ -782,6 +802,7 @@ Partial Public Class frmSelrodexProfile
     End Sub
 
     ' Sets the supplier combo to the row matching the given PublicId; falls back to "(none)".
+    #If REPEAT Then ' another version of these members is built (README)
     Private Sub SelectStockSupplierInCombo(publicId As String)
         For i As Integer = 0 To cboStockSupplier.Items.Count - 1
             Dim item = TryCast(cboStockSupplier.Items(i), StockSupplierItem)
@@ -794,5 +815,6 @@ Partial Public Class frmSelrodexProfile
         Next
         If cboStockSupplier.Items.Count > 0 Then cboStockSupplier.SelectedIndex = 0
     End Sub
+    #End If
 
 End Class

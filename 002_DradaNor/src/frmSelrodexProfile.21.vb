@@ -1,7 +1,9 @@
 Imports Selrodex.Business.Client
 Imports Selrodex.Business.Client.Models
 
+#If REPEAT Then ' the attribute stands on frmSelrodexProfile.vb
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+#End If
 Partial Public Class frmSelrodexProfile
     Inherits System.Windows.Forms.Form
 
@@ -27,6 +29,7 @@ Partial Public Class frmSelrodexProfile
 #End Region
 
 
+    #If REPEAT Then ' another version of these members is built (README)
     ''' <summary>
     ''' 50 × 1024 × 1024 bytes, which is 50 MiB for each attached file. The L suffix makes the
     ''' constant a Long, the same type .NET uses for file lengths such as FileInfo.Length.
@@ -39,6 +42,7 @@ Partial Public Class frmSelrodexProfile
     ''' per-file maximum.
     ''' </summary>
     Private Const FeedbackMaxTotalBytes As Long = 209715200L
+    #End If
 
     'Required by the Windows Form Designer
 

@@ -7,6 +7,7 @@ Partial Public Class frmSelrodexProfile
 
 #Region "Suppliers tab event handlers"
 
+    #If REPEAT Then ' another version of these members is built (README)
     ''' <summary>
     ''' Nothing puts the form in new-record mode, where only Save is offered.
     ''' </summary>
@@ -61,6 +62,7 @@ Partial Public Class frmSelrodexProfile
             End If
         Next
     End Sub
+    #End If
 
 #End Region
 
@@ -86,6 +88,7 @@ Partial Public Class frmSelrodexProfile
         txtEqName.Focus()
     End Sub
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Sub BindEquipmentToForm(ByVal eq As EquipmentDto)
         _selectedEquipment = eq
 
@@ -171,6 +174,7 @@ Partial Public Class frmSelrodexProfile
             End If
         Next
     End Sub
+    #End If
 
 #End Region
 
@@ -231,6 +235,7 @@ Partial Public Class frmSelrodexProfile
     ' Tier-gate handler for gated tabs. Clears the destination ListView so the
     ' user doesn't see stale rows, then either falls back to the status line
     ' (when the list isn't on a tab page) or shows the in-page overlay.
+    #If REPEAT Then ' another version of these members is built (README)
     Private Sub HandleTierGate(ByVal target As ListView, ByVal ex As SelrodexApiException, ByVal fallback As String)
         If target IsNot Nothing Then
             target.BeginUpdate()
@@ -262,10 +267,12 @@ Partial Public Class frmSelrodexProfile
         End While
         Return Nothing
     End Function
+    #End If
 
     ' Shows the upgrade card for a gated tab, creating it on first use.
     ' business_plus_required and subscription_required get the Business Plus
     ' branding; any other code gets the Business branding.
+    #If REPEAT Then ' another version of these members is built (README)
     Private Sub ShowOrUpdateGateOverlay(ByVal tabPage As TabPage,
         ByVal ex As SelrodexApiException, ByVal fallback As String)
         Dim isBusinessPlus As Boolean = (ex.Code = "business_plus_required" OrElse
@@ -396,6 +403,7 @@ Partial Public Class frmSelrodexProfile
         overlay.Visible = True
         lblStatus.Text = ""
     End Sub
+    #End If
 
     Private Sub OnPricingButtonClick(ByVal sender As Object, ByVal e As EventArgs)
         Try
@@ -417,6 +425,7 @@ Partial Public Class frmSelrodexProfile
     End Sub
 
     ' Hides the gate overlay on the given tab page, if one exists.
+    #If REPEAT Then ' another version of these members is built (README)
     Private Sub ClearGateOverlay(ByVal tabPage As TabPage)
         If tabPage Is Nothing Then Return
         Dim overlay As Panel = Nothing
@@ -425,8 +434,10 @@ Partial Public Class frmSelrodexProfile
             overlay.Visible = False
         End If
     End Sub
+    #End If
 
     ' Bumps the busy count and toggles the busy cursor.
+    #If REPEAT Then ' another version of these members is built (README)
     Private Sub WithBusy(ByVal busy As Boolean, Optional ByVal message As String = Nothing)
         ' Busy calls nest: the default cursor comes back only after every busy call has been
         ' matched by a release. Extra releases cannot push the count below zero.
@@ -456,8 +467,10 @@ Partial Public Class frmSelrodexProfile
             Case Else : Return s
         End Select
     End Function
+    #End If
 
     ' Rebuild cboJobClient from the cached clients list.
+    #If REPEAT Then ' another version of these members is built (README)
     Private Sub PopulateClientsCombo()
         cboJobClient.BeginUpdate()
         cboJobClient.Items.Clear()
@@ -477,8 +490,10 @@ Partial Public Class frmSelrodexProfile
             cboJobClient.SelectedIndex = 0
         End If
     End Sub
+    #End If
 
     ' Render _jobsRows into lstJobs.
+    #If REPEAT Then ' another version of these members is built (README)
     Private Sub RenderJobsList()
         lstJobs.BeginUpdate()
         lstJobs.Items.Clear()
@@ -527,6 +542,7 @@ Partial Public Class frmSelrodexProfile
             Case Else : Return If(s, "")
         End Select
     End Function
+    #End If
 
     Private Sub cmdAddJob_Click(ByVal sender As Object, ByVal e As EventArgs) _
             Handles cmdAddJob.Click
@@ -614,6 +630,7 @@ Partial Public Class frmSelrodexProfile
 #Region "Job files"
 
     ' Clear the files pane and disable the file action buttons.
+    #If REPEAT Then ' another version of these members is built (README)
     Private Sub ClearJobFiles()
         _jobFiles = Nothing
         lstJobFiles.Items.Clear()
@@ -629,6 +646,7 @@ Partial Public Class frmSelrodexProfile
         If bytes < 1024 * 1024 Then Return (CDec(bytes) / 1024D).ToString("0.0") & " KB"
         Return (CDec(bytes) / (1024D * 1024D)).ToString("0.00") & " MB"
     End Function
+    #End If
 
     Private Sub lstJobFiles_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) _
             Handles lstJobFiles.SelectedIndexChanged
@@ -638,10 +656,12 @@ Partial Public Class frmSelrodexProfile
     End Sub
 
     ' Returns the currently-selected file's QuoteFileDto, or Nothing.
+    #If REPEAT Then ' another version of these members is built (README)
     Private Function SelectedJobFile() As QuoteFileDto
         If lstJobFiles.SelectedItems.Count = 0 Then Return Nothing
         Return TryCast(lstJobFiles.SelectedItems(0).Tag, QuoteFileDto)
     End Function
+    #End If
 
     ' Cache directory: %LocalAppData%\{CommanderWindowTitle}\jobcache\{jobPublicId}\
     Private Function JobCacheDir() As String

@@ -15,11 +15,13 @@ Imports Selrodex.Business.Client.Models
 Partial Public Class frmSelrodexProfile
     Inherits Form
 
+    #If REPEAT Then ' another version of these members is built (README)
     ''' <summary>
     ''' Shared by every instance of the form. The products button appends "/products" directly to
     ''' this value, so it is used as a bare origin with no trailing path.
     ''' </summary>
     Public Shared Property WebOrigin As String
+    #End If
 
     ' Product editor state
     '' Cached reference data for the product editor's material and stock dropdowns.
@@ -477,6 +479,7 @@ Partial Public Class frmSelrodexProfile
 
 #Region "Equipment tab (gated by equipment)"
 
+    #If REPEAT Then ' another version of these members is built (README)
     ''' <summary>
     ''' Same contract as the products list. A tag that is not an EquipmentDto binds the blank
     ''' new-machine state.
@@ -494,6 +497,7 @@ Partial Public Class frmSelrodexProfile
         BindEquipmentToForm(Nothing)
         txtEqName.Focus()
     End Sub
+    #End If
 
     Private Sub BindEquipmentToForm(eq As EquipmentDto)
         _selectedEquipment = eq
@@ -595,6 +599,7 @@ Partial Public Class frmSelrodexProfile
 
 #Region "Team tab (admin gated)"
 
+    #If REPEAT Then ' another version of these members is built (README)
     ''' <summary>
     ''' Tracks the selected team member or invitation so action buttons (change role / remove /
     ''' cancel invite) know which row they're acting on.
@@ -646,6 +651,7 @@ Partial Public Class frmSelrodexProfile
             cmdMemberCancelInvite.Visible = False
         End If
     End Sub
+    #End If
 
 #End Region
 

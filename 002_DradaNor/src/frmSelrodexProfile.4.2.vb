@@ -4,6 +4,7 @@ Imports Selrodex.Business.Client
 Partial Public Class frmSelrodexProfile
     Inherits System.Windows.Forms.Form
 
+    #If REPEAT Then ' another version of these members is built (README)
     ''' <summary>
     ''' 50 MB is 52,428,800 bytes and 200 MB is 209,715,200 bytes. The status messages spell out
     ''' these figures, so keep them in step.
@@ -272,5 +273,6 @@ Partial Public Class frmSelrodexProfile
             MyBase.Dispose(disposing)
         End Try
     End Sub
+    #End If
 
 End Class

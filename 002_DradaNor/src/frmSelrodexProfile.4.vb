@@ -181,6 +181,7 @@ Partial Public Class frmSelrodexProfile
         lblStatus.Text = ""
     End Sub
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Sub OnPricingButtonClick(sender As Object, e As EventArgs)
         ' Open the pricing page in the user's default browser. Falls back to a clipboard
         ' copy and a message when Shell execution is blocked (locked-down environments).
@@ -199,6 +200,7 @@ Partial Public Class frmSelrodexProfile
             End Try
         End Try
     End Sub
+    #End If
 
     ''' <summary>
     ''' A null tab or a tab without an overlay is a no-op. The hidden overlay stays in the
@@ -350,6 +352,7 @@ Partial Public Class frmSelrodexProfile
         End Select
     End Function
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Sub cmdAddJob_Click(sender As Object, e As EventArgs) Handles cmdAddJob.Click
         ' Switch the editor to "New job" mode. The actual job is only created when the
         ' user clicks Save.
@@ -439,6 +442,7 @@ Partial Public Class frmSelrodexProfile
             _suppressJobFormEvents = False
         End Try
     End Sub
+    #End If
 
 
 #End Region
@@ -467,11 +471,13 @@ Partial Public Class frmSelrodexProfile
         Return $"{bytes / (1024 * 1024D):0.00} MB"
     End Function
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Sub lstJobFiles_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstJobFiles.SelectedIndexChanged
         Dim hasSel As Boolean = lstJobFiles.SelectedItems.Count > 0
         cmdJobFileOpen.Enabled = hasSel
         cmdJobFileDownload.Enabled = hasSel
     End Sub
+    #End If
 
     ''' <summary>
     ''' Reads only the first selected row. It returns Nothing when nothing is selected or the Tag is
@@ -482,6 +488,7 @@ Partial Public Class frmSelrodexProfile
         Return TryCast(lstJobFiles.SelectedItems(0).Tag, QuoteFileDto)
     End Function
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Function JobCacheDir() As String
         ' Each job gets its own subfolder under the local app-data jobcache folder so two
         ' jobs with a file of the same name don't trample each other.
@@ -495,6 +502,7 @@ Partial Public Class frmSelrodexProfile
         Directory.CreateDirectory(dir)
         Return dir
     End Function
+    #End If
 
     ''' <summary>
     ''' Each invalid file-name character becomes an underscore, so "a:b?.nc" becomes "a_b_.nc".

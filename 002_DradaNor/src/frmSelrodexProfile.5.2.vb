@@ -39,6 +39,7 @@ Partial Public Class frmSelrodexProfile
 #Region "Stock"
 
     ' ---- Strongly-typed wrapper items for the ComboBoxes ---------
+    #If REPEAT Then ' another version of these members is built (README)
     Private NotInheritable Class StockMaterialItem
         ''' <summary>
         ''' The combo box shows DisplayName through ToString, while Slug travels with the item.
@@ -65,6 +66,7 @@ Partial Public Class frmSelrodexProfile
             Return DisplayName
         End Function
     End Class
+    #End If
 
 #End Region
 
@@ -73,6 +75,7 @@ Partial Public Class frmSelrodexProfile
     ' =================================================================
 #Region "Jobs"
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private NotInheritable Class JobClientItem
         Public ReadOnly Property PublicId As String
         Public ReadOnly Property DisplayName As String
@@ -84,6 +87,7 @@ Partial Public Class frmSelrodexProfile
             Return DisplayName
         End Function
     End Class
+    #End If
 
 #End Region
 
@@ -93,6 +97,7 @@ Partial Public Class frmSelrodexProfile
     ' =================================================================
 #Region "Equipment"
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub cmdRefreshEquipment_Click(sender As Object, e As EventArgs) Handles cmdRefreshEquipment.Click
         Await ReloadEquipmentAsync()
     End Sub
@@ -104,6 +109,7 @@ Partial Public Class frmSelrodexProfile
     Private Async Sub chkEquipmentShowArchived_CheckedChanged(sender As Object, e As EventArgs) Handles chkEquipmentShowArchived.CheckedChanged
         Await ReloadEquipmentAsync()
     End Sub
+    #End If
 
     Private Async Function ReloadEquipmentAsync() As Task
         ' Before a client exists, reloading does nothing.

@@ -38,6 +38,7 @@ Partial Public Class frmSelrodexProfile
         End Try
     End Sub
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub cmdEquipmentRestore_Click(sender As Object, e As EventArgs) Handles cmdEquipmentRestore.Click
         If _client Is Nothing OrElse _selectedEquipment Is Nothing Then Return
         ' Read before the awaits so the restore and the reselect below both use the machine that
@@ -64,11 +65,13 @@ Partial Public Class frmSelrodexProfile
             cmdEquipmentRestore.Enabled = True
         End Try
     End Sub
+    #End If
 
 #End Region
 
 #Region "Team tab"
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub cmdRefreshTeam_Click(sender As Object, e As EventArgs) Handles cmdRefreshTeam.Click
         Await ReloadTeamAsync()
     End Sub
@@ -169,6 +172,7 @@ Partial Public Class frmSelrodexProfile
             cmdInviteSend.Enabled = True
         End Try
     End Sub
+    #End If
 
 #End Region
 

@@ -143,6 +143,7 @@ Partial Public Class frmSelrodexProfile
 
 #End Region
 
+        #If REPEAT Then ' another version of these members is built (README)
         ''' <summary>
         ''' This handler is Async Sub, so the form shows once the first Await starts and tab data
         ''' fills in afterwards.
@@ -191,5 +192,6 @@ Partial Public Class frmSelrodexProfile
             ' flows cleanly into the Team tab's populated invite list.
             Await LoadCurrentTabAsync()
         End Sub
+        #End If
 
 End Class

@@ -15,6 +15,7 @@ Imports Selrodex.Business.Client.Exceptions
 Partial Public Class frmSelrodexProfile
 
 
+    #If REPEAT Then ' another version of these members is built (README)
     ''' <summary>
     ''' Wraps a tax for a checked list; ToString gives DisplayLabel, or an empty string when no tax
     ''' is wrapped, so the list never shows a null entry.
@@ -33,6 +34,7 @@ Partial Public Class frmSelrodexProfile
         End Function
 
     End Class
+    #End If
 
 
     ''' <summary>

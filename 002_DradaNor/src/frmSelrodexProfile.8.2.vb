@@ -12,6 +12,7 @@ Partial Public Class frmSelrodexProfile
     ' ============================================================
     ' Jobs
     ' ============================================================
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Function ReloadJobsAsync() As Task
         If _client Is Nothing Then Exit Function
         WithBusy(True, "Loading jobs...")
@@ -83,6 +84,7 @@ Partial Public Class frmSelrodexProfile
         ' Load the files attached to the selected job.
         Await LoadJobFilesAsync(m)
     End Sub
+    #End If
 
     ' ============================================================
     ' Job detail panel - files list
@@ -126,6 +128,7 @@ Partial Public Class frmSelrodexProfile
     ' customer-attached file. A cached copy whose size matches
     ' the server's is reused; otherwise the file is downloaded
     ' again and overwrites the cached copy.
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Function EnsureJobFileCachedAsync(f As QuoteFileDto) As Task(Of String)
         Dim dir As String = JobCacheDir()
         ' When there is no original name, the PublicId becomes the cached file name.
@@ -162,5 +165,6 @@ Partial Public Class frmSelrodexProfile
     Private Async Sub cmdJobFileOpen_Click(sender As Object, e As EventArgs) Handles cmdJobFileOpen.Click
         Await OpenSelectedJobFileAsync()
     End Sub
+    #End If
 
 End Class

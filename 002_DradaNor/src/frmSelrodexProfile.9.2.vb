@@ -12,6 +12,7 @@ Partial Public Class frmSelrodexProfile
         Await OpenSelectedJobFileAsync()
     End Sub
 
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Function OpenSelectedJobFileAsync() As Task
         Dim file = SelectedJobFile()
         If file Is Nothing Then Return
@@ -27,6 +28,7 @@ Partial Public Class frmSelrodexProfile
             WithBusy(False, Nothing)
         End Try
     End Function
+    #End If
 #Region "  Job workflow buttons  "
 
     ''' <summary>

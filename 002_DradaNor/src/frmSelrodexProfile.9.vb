@@ -22,6 +22,7 @@ Partial Public Class frmSelrodexProfile
     ' ==================================================================
     '  Load / refresh.
     ' ==================================================================
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Function ReloadEquipmentAsync() As Task
         ' With no client the method returns at once and the list keeps whatever it showed before.
         If _client Is Nothing Then Return
@@ -64,6 +65,7 @@ Partial Public Class frmSelrodexProfile
             WithBusy(False, Nothing)
         End Try
     End Function
+    #End If
 
     Private Async Sub frmSelrodexProfile_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         BusinessFormChrome.ApplyChrome(Me, Nothing, Nothing)
@@ -93,6 +95,7 @@ Partial Public Class frmSelrodexProfile
     ' ==================================================================
     '  Selection / form controls.
     ' ==================================================================
+    #If REPEAT Then ' another version of these members is built (README)
     Private Async Sub cmdEquipmentSave_Click(sender As Object, e As EventArgs) Handles cmdEquipmentSave.Click
         If _client Is Nothing Then Return
         ' The name is trimmed, so a name of only spaces counts as empty and is rejected.
@@ -180,5 +183,6 @@ Partial Public Class frmSelrodexProfile
             cmdEquipmentArchive.Enabled = True
         End Try
     End Sub
+    #End If
 
 End Class

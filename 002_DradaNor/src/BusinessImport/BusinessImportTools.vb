@@ -769,7 +769,7 @@ Namespace BusinessImport
         Private Function StageSummary(import As StagedImport) As JObject
             Dim rows = import.Rows
             Dim resolved = rows.Where(Function(r) r.Ref Is Nothing).ToList()
-            Dim countOf = Function(s As StagedStatus) resolved.Count(Function(r) r.Status = s)
+            Dim countOf = Function(s As StagedStatus) resolved.AsEnumerable().Count(Function(r) r.Status = s)
             Dim changed = Function(r As StagedRow) ImportStaging.ChangedFields(import.Kind, r, import.MatchMode).Count > 0
             Dim summary = New JObject(
                 New JProperty("import_id", import.Id),
@@ -778,9 +778,9 @@ Namespace BusinessImport
                 New JProperty("rows_read", import.RowsRead),
                 New JProperty("rows_skipped", import.RowsSkipped),
                 New JProperty("new", countOf(StagedStatus.[New])),
-                New JProperty("update", resolved.Count(Function(r) r.Status = StagedStatus.Update AndAlso changed(r))),
-                New JProperty("check", resolved.Count(Function(r) r.Status = StagedStatus.Check AndAlso changed(r))),
-                New JProperty("same", countOf(StagedStatus.Same) + resolved.Count(Function(r) (r.Status = StagedStatus.Update OrElse r.Status = StagedStatus.Check) AndAlso Not changed(r))),
+                New JProperty("update", resolved.AsEnumerable().Count(Function(r) r.Status = StagedStatus.Update AndAlso changed(r))),
+                New JProperty("check", resolved.AsEnumerable().Count(Function(r) r.Status = StagedStatus.Check AndAlso changed(r))),
+                New JProperty("same", countOf(StagedStatus.Same) + resolved.AsEnumerable().Count(Function(r) (r.Status = StagedStatus.Update OrElse r.Status = StagedStatus.Check) AndAlso Not changed(r))),
                 New JProperty("duplicate_in_file", countOf(StagedStatus.Duplicate)),
                 New JProperty("problem", countOf(StagedStatus.Problem)),
                 New JProperty("match_mode", import.MatchMode))
@@ -896,13 +896,13 @@ Namespace BusinessImport
             SelrodexBusinessIntegrationBridge.RaiseAccountChanged()
             FollowAlong(staged.Kind.Name, owner)
 
-            Dim leftOut = staged.Rows.Count(Function(r) Not r.Include)
+            Dim leftOut = staged.Rows.AsEnumerable().Count(Function(r) Not r.Include)
             Dim result As New JObject(
                 New JProperty("imported", True),
                 New JProperty("import_id", batch.PublicId),
                 New JProperty("created", batch.CreatedCount),
                 New JProperty("updated", batch.UpdatedCount),
-                New JProperty("unchanged", unchanged + If(batch.Rows IsNot Nothing, batch.Rows.Count(Function(r) r.Action = "same"), 0)),
+                New JProperty("unchanged", unchanged + If(batch.Rows IsNot Nothing, batch.Rows.AsEnumerable().Count(Function(r) r.Action = "same"), 0)),
                 New JProperty("left_out", leftOut),
                 New JProperty("kinds", JObject.FromObject(batch.Kinds)))
             ' Server row indexes are zero-based, so Index 0 is labelled "Row 1". Local warnings

@@ -3,6 +3,7 @@ Imports System.Collections.Generic
 
 Namespace BusinessImport
 Friend Module DictionaryExtensions
+    <System.Runtime.CompilerServices.Extension()>
     Public Function GetValueOrDefault(Of TKey, TValue)(d As Dictionary(Of TKey, TValue), key As TKey) As TValue
         Dim value As TValue = Nothing
         ' Null checks must short-circuit first, since TryGetValue throws on a null key.

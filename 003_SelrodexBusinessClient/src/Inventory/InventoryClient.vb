@@ -87,13 +87,16 @@ Namespace Inventory
                                                   Optional paymentTerms As String = Nothing,
                                                   Optional leadTimeDays As Integer? = Nothing,
                                                   Optional notes As String = Nothing,
+                                                  Optional addressLine2 As String = Nothing,
+                                                  Optional accountNumber As String = Nothing,
                                                   Optional ct As CancellationToken = Nothing) As Task(Of SupplierDto)
             If String.IsNullOrWhiteSpace(publicId) Then Throw New ArgumentException("publicId required.", NameOf(publicId))
             Dim payload = New With {
                 .name = name, .contact_name = contactName, .email = email, .phone = phone,
                 .website = website, .address_line1 = addressLine1, .city = city,
                 .region = region, .postal_code = postalCode, .country = country,
-                .payment_terms = paymentTerms, .lead_time_days = leadTimeDays, .notes = notes
+                .payment_terms = paymentTerms, .lead_time_days = leadTimeDays, .notes = notes,
+                .address_line2 = addressLine2, .account_number = accountNumber
             }
             Return Await _api.PutAsync(Of SupplierDto)($"/inventory/suppliers/{publicId}", payload, True, ct)
         End Function
