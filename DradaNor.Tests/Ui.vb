@@ -20,9 +20,13 @@ Friend Module Ui
         control.GetType().GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(control, {EventArgs.Empty})
     End Sub
 
-    ''' <summary>The profile window on a signed-up client, shown with its first tab loaded.</summary>
-    Friend Async Function ProfileAsync(Optional name As String = "Tester") As Task(Of DradaNor.frmSelrodexProfile)
-        Dim client = Await SignedUpAsync(name)
+    ''' <summary>
+    ''' The profile window on a signed-up client, shown on this thread, whose awaits come back to
+    ''' it as they do in the program.
+    ''' </summary>
+    Friend Function Profile(Optional name As String = "Tester") As DradaNor.frmSelrodexProfile
+        Dim client = SignedUpAsync(name).GetAwaiter().GetResult()
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         Dim form As New DradaNor.frmSelrodexProfile(client)
         form.Show()
         Return form
@@ -32,5 +36,22 @@ Friend Module Ui
     Friend Sub Open(form As DradaNor.frmSelrodexProfile, tab As TabPage)
         form.tabs.SelectedTab = tab
         Application.DoEvents()
+    End Sub
+End Module
+
+Friend Module Dialogs
+    ''' <summary>Answers the next message box or dialog that opens with the given result.</summary>
+    Friend Sub AnswerNext(result As DialogResult, Optional fill As Action(Of Form) = Nothing)
+        Dim known = Application.OpenForms.Cast(Of Form)().ToList()
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick,
+            Sub()
+                Dim opened = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) Not known.Contains(f) AndAlso f.Modal)
+                If opened Is Nothing Then Return
+                timer.Stop()
+                fill?.Invoke(opened)
+                opened.DialogResult = result
+            End Sub
+        timer.Start()
     End Sub
 End Module

@@ -12,6 +12,7 @@ Partial Public Class frmSelrodexProfile
 	Public Shared Property WebOrigin As String = "https://portal.example"
 
 	Public Property PreselectTab As String
+	#End If
 
 	Private _suppressClientFormEvents As Boolean = False
 	Private _teamMyRole As String = "staff"
@@ -19,6 +20,7 @@ Partial Public Class frmSelrodexProfile
 	Private _suppressJobFormEvents As Boolean = False
 	Private _feedbackAttachments As New List(Of String)()
 
+	#If REPEAT Then ' another version of these members is built (README)
 	Public Sub New()
 		InitializeComponent()
 	End Sub

@@ -34,7 +34,9 @@ Partial Public Class frmSelrodexProfile
     ''' so setting one leaves the others as they are. The stock, supplier and equipment editors have
     ''' no such field.
     ''' </summary>
+    #If REPEAT Then ' another version of these members is built (README)
     Private _suppressClientFormEvents As Boolean
+    #End If
     ''' <summary>
     ''' Form-wide and separate from _selectedClient, so this list does not change when a different
     ''' client is selected.
@@ -82,7 +84,9 @@ Partial Public Class frmSelrodexProfile
     ''' being set at once.
     ''' </summary>
     Private _selectedTeamInvite As PendingInvitationDto
+    #If REPEAT Then ' another version of these members is built (README)
     Private _teamMyRole As String
+    #End If
 #End Region
 
 
@@ -91,7 +95,9 @@ Partial Public Class frmSelrodexProfile
     ''' Dictionary keys are unique, so each TabPage maps to at most one Panel. Adding a second Panel
     ''' for the same TabPage with Add throws; assigning it through the indexer replaces the first.
     ''' </summary>
+    #If REPEAT Then ' another version of these members is built (README)
     Private _gateOverlays As Dictionary(Of TabPage, Panel)
+    #End If
     Private _jobsRows As List(Of JobDto)
     ''' <summary>
     ''' Billing summaries are keyed by String, one summary per key. A lookup with a key that is not
@@ -103,7 +109,9 @@ Partial Public Class frmSelrodexProfile
     ''' _clientTaxesCache.
     ''' </summary>
     Private _jobsClients As List(Of ClientDto)
+    #If REPEAT Then ' another version of these members is built (README)
     Private _suppressJobFormEvents As Boolean
+    #End If
     ''' <summary>
     ''' Job files are held as QuoteFileDto, the same DTO type used for quote files.
     ''' </summary>
@@ -113,7 +121,9 @@ Partial Public Class frmSelrodexProfile
     ''' ReadOnly fixes the list reference once it is assigned in the declaration or a constructor.
     ''' Items can still be added to and removed from the list afterwards.
     ''' </summary>
+    #If REPEAT Then ' another version of these members is built (README)
     Private ReadOnly _feedbackAttachments As List(Of String)
+    #End If
     Private _feedbackShotCount As Integer
     ''' <summary>
     ''' The two window titles are constants, so their text cannot be changed at run time.
