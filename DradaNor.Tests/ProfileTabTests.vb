@@ -13,6 +13,60 @@ Public Class ProfileTabTests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Add, name, Save; then select the new row, rename it, Save.</summary>
+    Private Shared Sub CreateAndRename(list As ListView, add As Control, save As Control, name As TextBox, status As Label, first As String, Optional fill As Action = Nothing)
+        Click(add)
+        name.Text = first
+        fill?.Invoke()
+        Click(save)
+        Assert.True(Until(Function() Names(list).Contains(first)), status.Text)
+        SelectRow(list, first)
+        name.Text = first & " 2"
+        Click(save)
+        Assert.True(Until(Function() Names(list).Contains(first & " 2")), status.Text)
+        Assert.DoesNotContain(first, Names(list))
+    End Sub
+
+    <Fact>
+    Public Sub StockTabCreatesAndRenames()
+        Using form = Profile()
+            Open(form, form.tabStock)
+            CreateAndRename(form.lstStock, form.cmdAddStock, form.cmdStockSave, form.txtStockName, form.lblStockEditStatus, "Birch ply")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProductsTabCreatesAndRenames()
+        Using form = Profile()
+            Open(form, form.tabProducts)
+            CreateAndRename(form.lstProducts, form.cmdAddProduct, form.cmdProductSave, form.txtProductName, form.lblProductEditStatus, "Sign", Sub() form.txtProductPrice.Text = "12.50")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SuppliersTabCreatesAndRenames()
+        Using form = Profile()
+            Open(form, form.tabSuppliersList)
+            CreateAndRename(form.lstSuppliers, form.cmdAddSupplier, form.cmdSupplierSave, form.txtSupName, form.lblSupplierEditStatus, "Timber Co", Sub() form.txtSupEmail.Text = "sales@timber.test")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EquipmentTabCreatesAndRenames()
+        Using form = Profile()
+            Open(form, form.tabEquipment)
+            CreateAndRename(form.lstEquipment, form.cmdAddEquipment, form.cmdEquipmentSave, form.txtEqName, form.lblEquipmentEditStatus, "Router")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub JobsTabCreatesAndRenames()
+        Using form = Profile()
+            Open(form, form.tabJobs)
+            CreateAndRename(form.lstJobs, form.cmdAddJob, form.cmdJobSave, form.txtJobName, form.lblJobEditStatus, "Gate")
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ClientsTabCreatesRenamesAndArchives()
         Using form = Profile()
@@ -33,6 +87,35 @@ Public Class ProfileTabTests
             Click(form.cmdClientArchive)
             Assert.True(Until(Function() form.lblClientEditStatus.Text = "Archived."), form.lblClientEditStatus.Text)
             Assert.DoesNotContain("Acme Pty", Names(form.lstClients))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AccountTabResendsTheVerificationAndSeesItDone()
+        Using form = Profile()
+            Click(form.cmdResendVerify)
+            Assert.True(Until(Function() form.lblVerifyStatus.Text.StartsWith("Verification email sent")), form.lblVerifyStatus.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TeamTabInvitesAMember()
+        Using form = Profile()
+            Open(form, form.tabTeam)
+            form.txtInviteEmail.Text = "new.member@example.test"
+            Click(form.cmdInviteSend)
+            Assert.True(Until(Function() form.lstTeam.Items.Cast(Of ListViewItem)().Any(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Any(Function(s) s.Text = "new.member@example.test"))), form.lblTeamEditStatus.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FeedbackTabSendsTheReport()
+        Using form = Profile()
+            Open(form, form.tabFeedback)
+            form.txtFeedbackSubject.Text = "Crash on save"
+            form.txtFeedbackMessage.Text = "It closes when I save."
+            Click(form.cmdFeedbackSubmit)
+            Assert.True(Until(Function() form.lblFeedbackStatus.Text.StartsWith("Sent!")), form.lblFeedbackStatus.Text)
         End Using
     End Sub
 End Class

@@ -23,4 +23,18 @@ Friend Module StandIn
         Await client.Auth.SignUpAsync($"{Guid.NewGuid():N}@example.test", "password1", name)
         Return client
     End Function
+
+    ''' <summary>A signed-up client whose email is verified, as by the link in its mail.</summary>
+    Friend Async Function VerifiedAsync(Optional name As String = "Tester") As Task(Of SelrodexBusinessClient)
+        Dim client = Await SignedUpAsync(name)
+        Await client.Auth.VerifyEmailAsync(MailedToken(client.State.Account.Email))
+        Await client.Auth.GetMeAsync()
+        Return client
+    End Function
+
+    ''' <summary>The token that the stand-in mailed to an account.</summary>
+    Friend Function MailedToken(email As String) As String
+        Dim db = CType(GetType(SelrodexServer.StandInServer).GetField("_db", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Server), Newtonsoft.Json.Linq.JObject)
+        Return db("accounts").First(Function(a) a.Value(Of String)("email") = email).Value(Of String)("_verify_token")
+    End Function
 End Module

@@ -24,8 +24,8 @@ Friend Module Ui
     ''' The profile window on a signed-up client, shown on this thread, whose awaits come back to
     ''' it as they do in the program.
     ''' </summary>
-    Friend Function Profile(Optional name As String = "Tester") As DradaNor.frmSelrodexProfile
-        Dim client = SignedUpAsync(name).GetAwaiter().GetResult()
+    Friend Function Profile(Optional name As String = "Tester", Optional verified As Boolean = False) As DradaNor.frmSelrodexProfile
+        Dim client = If(verified, VerifiedAsync(name), SignedUpAsync(name)).GetAwaiter().GetResult()
         Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         Dim form As New DradaNor.frmSelrodexProfile(client)
         form.Show()
@@ -50,7 +50,7 @@ Friend Module Dialogs
                 If opened Is Nothing Then Return
                 timer.Stop()
                 fill?.Invoke(opened)
-                opened.DialogResult = result
+                If result <> DialogResult.None Then opened.DialogResult = result
             End Sub
         timer.Start()
     End Sub
