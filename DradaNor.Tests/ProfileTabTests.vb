@@ -29,93 +29,179 @@ Public Class ProfileTabTests
 
     <Fact>
     Public Sub StockTabCreatesAndRenames()
-        Using form = Profile()
-            Open(form, form.tabStock)
-            CreateAndRename(form.lstStock, form.cmdAddStock, form.cmdStockSave, form.txtStockName, form.lblStockEditStatus, "Birch ply")
-        End Using
+        OnUiThread(
+            Sub()
+                Using form = Profile()
+                    Open(form, form.tabStock)
+                    CreateAndRename(form.lstStock, form.cmdAddStock, form.cmdStockSave, form.txtStockName, form.lblStockEditStatus, "Birch ply")
+                End Using
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub ProductsTabCreatesAndRenames()
-        Using form = Profile()
-            Open(form, form.tabProducts)
-            CreateAndRename(form.lstProducts, form.cmdAddProduct, form.cmdProductSave, form.txtProductName, form.lblProductEditStatus, "Sign", Sub() form.txtProductPrice.Text = "12.50")
-        End Using
+        OnUiThread(
+            Sub()
+                Using form = Profile()
+                    Open(form, form.tabProducts)
+                    CreateAndRename(form.lstProducts, form.cmdAddProduct, form.cmdProductSave, form.txtProductName, form.lblProductEditStatus, "Sign", Sub() form.txtProductPrice.Text = "12.50")
+                End Using
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub SuppliersTabCreatesAndRenames()
-        Using form = Profile()
-            Open(form, form.tabSuppliersList)
-            CreateAndRename(form.lstSuppliers, form.cmdAddSupplier, form.cmdSupplierSave, form.txtSupName, form.lblSupplierEditStatus, "Timber Co", Sub() form.txtSupEmail.Text = "sales@timber.test")
-        End Using
+        OnUiThread(
+            Sub()
+                Using form = Profile()
+                    Open(form, form.tabSuppliersList)
+                    CreateAndRename(form.lstSuppliers, form.cmdAddSupplier, form.cmdSupplierSave, form.txtSupName, form.lblSupplierEditStatus, "Timber Co", Sub() form.txtSupEmail.Text = "sales@timber.test")
+                End Using
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub EquipmentTabCreatesAndRenames()
-        Using form = Profile()
-            Open(form, form.tabEquipment)
-            CreateAndRename(form.lstEquipment, form.cmdAddEquipment, form.cmdEquipmentSave, form.txtEqName, form.lblEquipmentEditStatus, "Router")
-        End Using
+        OnUiThread(
+            Sub()
+                Using form = Profile()
+                    Open(form, form.tabEquipment)
+                    CreateAndRename(form.lstEquipment, form.cmdAddEquipment, form.cmdEquipmentSave, form.txtEqName, form.lblEquipmentEditStatus, "Router")
+                End Using
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub JobsTabCreatesAndRenames()
-        Using form = Profile()
-            Open(form, form.tabJobs)
-            CreateAndRename(form.lstJobs, form.cmdAddJob, form.cmdJobSave, form.txtJobName, form.lblJobEditStatus, "Gate")
-        End Using
+        OnUiThread(
+            Sub()
+                Using form = Profile()
+                    Open(form, form.tabJobs)
+                    CreateAndRename(form.lstJobs, form.cmdAddJob, form.cmdJobSave, form.txtJobName, form.lblJobEditStatus, "Gate")
+                End Using
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub ClientsTabCreatesRenamesAndArchives()
-        Using form = Profile()
-            Open(form, form.tabClients)
-            Click(form.cmdAddClient)
-            form.txtClientName.Text = "Acme"
-            form.txtClientEmail.Text = "acme@example.test"
-            Click(form.cmdClientSave)
-            Assert.True(Until(Function() Names(form.lstClients).Contains("Acme")), form.lblStatus.Text & "|" & String.Join(",", Names(form.lstClients)))
+        OnUiThread(
+            Sub()
+                Using form = Profile()
+                    Open(form, form.tabClients)
+                    Click(form.cmdAddClient)
+                    form.txtClientName.Text = "Acme"
+                    form.txtClientEmail.Text = "acme@example.test"
+                    Click(form.cmdClientSave)
+                    Assert.True(Until(Function() Names(form.lstClients).Contains("Acme")), form.lblStatus.Text & "|" & String.Join(",", Names(form.lstClients)))
 
-            SelectRow(form.lstClients, "Acme")
-            form.txtClientName.Text = "Acme Pty"
-            Click(form.cmdClientSave)
-            Assert.True(Until(Function() Names(form.lstClients).Contains("Acme Pty")), form.lblClientEditStatus.Text)
+                    SelectRow(form.lstClients, "Acme")
+                    form.txtClientName.Text = "Acme Pty"
+                    Click(form.cmdClientSave)
+                    Assert.True(Until(Function() Names(form.lstClients).Contains("Acme Pty")), form.lblClientEditStatus.Text)
 
-            SelectRow(form.lstClients, "Acme Pty")
-            AnswerNext(DialogResult.Yes)
-            Click(form.cmdClientArchive)
-            Assert.True(Until(Function() form.lblClientEditStatus.Text = "Archived."), form.lblClientEditStatus.Text)
-            Assert.DoesNotContain("Acme Pty", Names(form.lstClients))
-        End Using
+                    SelectRow(form.lstClients, "Acme Pty")
+                    AnswerNext(DialogResult.Yes)
+                    Click(form.cmdClientArchive)
+                    Assert.True(Until(Function() form.lblClientEditStatus.Text = "Archived."), form.lblClientEditStatus.Text)
+                    Assert.DoesNotContain("Acme Pty", Names(form.lstClients))
+                End Using
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub AccountTabResendsTheVerificationAndSeesItDone()
-        Using form = Profile()
-            Click(form.cmdResendVerify)
-            Assert.True(Until(Function() form.lblVerifyStatus.Text.StartsWith("Verification email sent")), form.lblVerifyStatus.Text)
-        End Using
+        OnUiThread(
+            Sub()
+                Using form = Profile()
+                    Click(form.cmdResendVerify)
+                    Assert.True(Until(Function() form.lblVerifyStatus.Text.StartsWith("Verification email sent")), form.lblVerifyStatus.Text)
+                End Using
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub TeamTabInvitesAMember()
-        Using form = Profile()
-            Open(form, form.tabTeam)
-            form.txtInviteEmail.Text = "new.member@example.test"
-            Click(form.cmdInviteSend)
-            Assert.True(Until(Function() form.lstTeam.Items.Cast(Of ListViewItem)().Any(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Any(Function(s) s.Text = "new.member@example.test"))), form.lblTeamEditStatus.Text)
-        End Using
+        OnUiThread(
+            Sub()
+                Using form = Profile()
+                    Open(form, form.tabTeam)
+                    form.txtInviteEmail.Text = "new.member@example.test"
+                    Click(form.cmdInviteSend)
+                    Assert.True(Until(Function() form.lstTeam.Items.Cast(Of ListViewItem)().Any(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Any(Function(s) s.Text = "new.member@example.test"))), form.lblTeamEditStatus.Text)
+                End Using
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub FeedbackTabSendsTheReport()
-        Using form = Profile()
-            Open(form, form.tabFeedback)
-            form.txtFeedbackSubject.Text = "Crash on save"
-            form.txtFeedbackMessage.Text = "It closes when I save."
-            Click(form.cmdFeedbackSubmit)
-            Assert.True(Until(Function() form.lblFeedbackStatus.Text.StartsWith("Sent!")), form.lblFeedbackStatus.Text)
-        End Using
+        OnUiThread(
+            Sub()
+                Using form = Profile()
+                    Open(form, form.tabFeedback)
+                    form.txtFeedbackSubject.Text = "Crash on save"
+                    form.txtFeedbackMessage.Text = "It closes when I save."
+                    Click(form.cmdFeedbackSubmit)
+                    Assert.True(Until(Function() form.lblFeedbackStatus.Text.StartsWith("Sent!")), form.lblFeedbackStatus.Text)
+                End Using
+            End Sub)
+    End Sub
+
+    ''' <summary>Posts a request from the Get Quotes tab through the posting dialog and its terms.</summary>
+    Private Shared Sub PostRequest(form As DradaNor.frmSelrodexProfile, title As String)
+        Open(form, form.tabGetQuotes)
+        AnswerNext(DialogResult.None,
+            Sub(dlg)
+                Dim post = DirectCast(dlg, DradaNor.frmPostQuoteRequest)
+                post.txtTitle.Text = title
+                post.txtDesc.Text = "Solid oak, 1800 x 900."
+                post.txtRegion.Text = "Brisbane" : post.txtState.Text = "QLD" : post.txtPostcode.Text = "4000"
+                post.cmbAddressType.SelectedIndex = 0 : post.cmbForklift.SelectedIndex = 1
+                AnswerNext(DialogResult.OK, Sub(terms) terms.Controls.OfType(Of CheckBox)().First().Checked = True)
+                Click(post.cmdPost)
+            End Sub)
+        Click(form.cmdPostRequest)
+        Assert.True(Until(Function() Names(form.lstRequests).Contains(title)), form.lblStatus.Text)
+    End Sub
+
+    <Fact>
+    Public Sub GetQuotesTabPostsARequest()
+        OnUiThread(
+            Sub()
+                Using form = Profile(verified:=True)
+                    PostRequest(form, "Oak table")
+                End Using
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BrowseTabOpensAnotherOrgsRequestAndMyBidsListsTheBid()
+        OnUiThread(
+            Sub()
+                Using buyer = Profile("Buyer", verified:=True)
+                    PostRequest(buyer, "Walnut desk")
+                End Using
+                Using maker = Profile("Maker", verified:=True)
+                    Open(maker, maker.tabBrowse)
+                    Assert.True(Until(Function() Names(maker.lstBrowse).Contains("Walnut desk")), maker.lblStatus.Text)
+                    SelectRow(maker.lstBrowse, "Walnut desk")
+                    StandIn.Server.Paid = True
+                    Try
+                        AnswerNext(DialogResult.None,
+                            Sub(dlg)
+                                Dim detail = DirectCast(dlg, DradaNor.frmQuoteRequestDetail)
+                                detail.txtBidAmount.Text = "450"
+                                detail.txtBidLeadTime.Text = "10"
+                                Click(detail.cmdSubmitBid)
+                                Until(Function() detail.DataChanged)
+                                detail.Close()
+                            End Sub)
+                        DoubleClick(maker.lstBrowse)
+                    Finally
+                        StandIn.Server.Paid = False
+                    End Try
+                    Open(maker, maker.tabMyBids)
+                    Assert.True(Until(Function() maker.lstMyBids.Items.Count = 1), maker.lblStatus.Text)
+                End Using
+            End Sub)
     End Sub
 End Class

@@ -35,6 +35,6 @@ Friend Module StandIn
     ''' <summary>The token that the stand-in mailed to an account.</summary>
     Friend Function MailedToken(email As String) As String
         Dim db = CType(GetType(SelrodexServer.StandInServer).GetField("_db", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Server), Newtonsoft.Json.Linq.JObject)
-        Return db("accounts").First(Function(a) a.Value(Of String)("email") = email).Value(Of String)("_verify_token")
+        Return CType(db("accounts"), Newtonsoft.Json.Linq.JArray).Cast(Of Newtonsoft.Json.Linq.JObject)().First(Function(a) a.Value(Of String)("email") = email).Value(Of String)("_verify_token")
     End Function
 End Module

@@ -3,8 +3,45 @@ Imports System.Windows.Forms
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-''' <summary>Drives the program's forms on the test thread, as a person would.</summary>
+''' <summary>Drives the program's forms on one window thread, as a person would.</summary>
 Friend Module Ui
+    Private ReadOnly Work As New Concurrent.BlockingCollection(Of Action)()
+    Private ReadOnly Worker As Threading.Thread = StartWorker()
+
+    Private Function StartWorker() As Threading.Thread
+        Dim thread As New Threading.Thread(
+            Sub()
+                For Each job In Work.GetConsumingEnumerable()
+                    job()
+                Next
+            End Sub) With {.IsBackground = True}
+        thread.SetApartmentState(Threading.ApartmentState.STA)
+        thread.Start()
+        Return thread
+    End Function
+
+    ''' <summary>
+    ''' Runs a test on the one thread that holds every window of the tests: under Mono, every
+    ''' WindowsFormsSynchronizationContext posts to the thread that made the first one.
+    ''' </summary>
+    Friend Sub OnUiThread(body As Action)
+        Dim failure As Exception = Nothing
+        Using done As New Threading.ManualResetEventSlim()
+            Work.Add(
+                Sub()
+                    Try
+                        body()
+                    Catch ex As Exception
+                        failure = ex
+                    Finally
+                        done.Set()
+                    End Try
+                End Sub)
+            done.Wait()
+        End Using
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
     ''' <summary>Pumps the window messages until the condition holds or 20 seconds pass.</summary>
     Friend Function Until(condition As Func(Of Boolean)) As Boolean
         Dim sw = Stopwatch.StartNew()
@@ -20,11 +57,17 @@ Friend Module Ui
         control.GetType().GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(control, {EventArgs.Empty})
     End Sub
 
+    ''' <summary>Double-clicks a list, which raises its MouseDoubleClick handlers.</summary>
+    Friend Sub DoubleClick(list As ListView)
+        list.GetType().GetMethod("OnMouseDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(list, {New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0)})
+    End Sub
+
     ''' <summary>
-    ''' The profile window on a signed-up client, shown on this thread, whose awaits come back to
+    ''' The profile window on a signed-up client, shown on the tests' window thread, whose awaits come back to
     ''' it as they do in the program.
     ''' </summary>
     Friend Function Profile(Optional name As String = "Tester", Optional verified As Boolean = False) As DradaNor.frmSelrodexProfile
+        Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
         Dim client = If(verified, VerifiedAsync(name), SignedUpAsync(name)).GetAwaiter().GetResult()
         Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         Dim form As New DradaNor.frmSelrodexProfile(client)
