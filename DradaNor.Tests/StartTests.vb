@@ -6,17 +6,12 @@ Public Class StartTests
     Public Sub TheStartOpensTheProfileWindowOnTheResumedSession()
         OnUiThread(
             Sub()
-                DradaNor.My.Settings.ApiBase = StandIn.BaseUri.ToString()
-                ' A session signed up before, kept where the program keeps it.
-                Dim before As New SelrodexBusinessClient(StandIn.BaseUri)
-                Task.Run(Function() before.Auth.SignUpAsync($"{Guid.NewGuid():N}@example.test", "password1")).GetAwaiter().GetResult()
+                Dim start = Started()
 
-                Dim form = DradaNor.My.Application.CreateProfileWindow()
-
-                Dim client = CType(GetType(DradaNor.frmSelrodexProfile).GetField("_client", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(form), SelrodexBusinessClient)
+                Dim client = CType(GetType(DradaNor.frmSelrodexProfile).GetField("_client", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(start.Form), SelrodexBusinessClient)
                 Assert.True(client.IsAuthenticated)
                 Assert.Same(client, DradaNor.SelrodexBusinessIntegrationBridge.GetClient())
-                Assert.Equal(before.State.Account.Email, client.State.Account.Email)
+                Assert.Equal(start.Email, client.State.Account.Email)
             End Sub)
     End Sub
 End Class

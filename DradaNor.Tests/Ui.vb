@@ -75,6 +75,17 @@ Friend Module Ui
         Return form
     End Function
 
+    ''' <summary>
+    ''' The profile window from the program's own start, on a session signed up before and kept
+    ''' where the program keeps it.
+    ''' </summary>
+    Friend Function Started() As (Form As DradaNor.frmSelrodexProfile, Email As String)
+        DradaNor.My.Settings.ApiBase = StandIn.BaseUri.ToString()
+        Dim before As New Selrodex.Business.Client.SelrodexBusinessClient(StandIn.BaseUri)
+        Task.Run(Function() before.Auth.SignUpAsync($"{Guid.NewGuid():N}@example.test", "password1")).GetAwaiter().GetResult()
+        Return (DradaNor.My.Application.CreateProfileWindow(), before.State.Account.Email)
+    End Function
+
     ''' <summary>Switches the window to a tab, which loads its data, and waits for the list.</summary>
     Friend Sub Open(form As DradaNor.frmSelrodexProfile, tab As TabPage)
         form.tabs.SelectedTab = tab

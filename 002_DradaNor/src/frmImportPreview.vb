@@ -19,10 +19,11 @@ Public Class frmImportPreview
     ''' </summary>
     Private ReadOnly _import As StagedImport
     ''' <summary>
-    ''' True only while Load fills the grid, so the CellValueChanged and CheckedChanged handlers
-    ''' return early instead of acting on half-built state.
+    ''' True until Load has filled the grid (the designer checks a mode button before the import
+    ''' is set), so the CellValueChanged and CheckedChanged handlers return early instead of acting
+    ''' on half-built state.
     ''' </summary>
-    Private _loading As Boolean
+    Private _loading As Boolean = True
 
     Public Sub New(ByVal import As StagedImport)
         InitializeComponent()
