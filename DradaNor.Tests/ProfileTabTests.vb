@@ -3,16 +3,6 @@ Imports Selrodex.Business.Client
 
 ''' <summary>Each tab of the profile window lists, creates and changes data through its own handlers.</summary>
 Public Class ProfileTabTests
-    Private Shared Function Names(list As ListView) As List(Of String)
-        Return list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToList()
-    End Function
-
-    Private Shared Sub SelectRow(list As ListView, text As String)
-        list.SelectedItems.Clear()
-        list.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = text).Selected = True
-        Application.DoEvents()
-    End Sub
-
     ''' <summary>Add, name, Save; then select the new row, rename it, Save.</summary>
     Private Shared Sub CreateAndRename(list As ListView, add As Control, save As Control, name As TextBox, status As Label, first As String, Optional fill As Action = Nothing)
         Click(add)
@@ -146,8 +136,11 @@ Public Class ProfileTabTests
             End Sub)
     End Sub
 
-    ''' <summary>Posts a request from the Get Quotes tab through the posting dialog and its terms.</summary>
-    Private Shared Sub PostRequest(form As DradaNor.frmSelrodexProfile, title As String)
+    ''' <summary>
+    ''' Posts a request from the Get Quotes tab through the posting dialog and its terms, with the
+    ''' NDA document that its file picker would have chosen.
+    ''' </summary>
+    Friend Shared Sub PostRequest(form As DradaNor.frmSelrodexProfile, title As String, Optional nda As String = Nothing)
         Open(form, form.tabGetQuotes)
         AnswerNext(DialogResult.None,
             Sub(dlg)
@@ -156,6 +149,10 @@ Public Class ProfileTabTests
                 post.txtDesc.Text = "Solid oak, 1800 x 900."
                 post.txtRegion.Text = "Brisbane" : post.txtState.Text = "QLD" : post.txtPostcode.Text = "4000"
                 post.cmbAddressType.SelectedIndex = 0 : post.cmbForklift.SelectedIndex = 1
+                If nda IsNot Nothing Then
+                    post.chkNdaRequired.Checked = True
+                    GetType(DradaNor.frmPostQuoteRequest).GetField("_ndaFile", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(post, nda)
+                End If
                 AnswerNext(DialogResult.OK, Sub(terms) terms.Controls.OfType(Of CheckBox)().First().Checked = True)
                 Click(post.cmdPost)
             End Sub)
@@ -173,6 +170,19 @@ Public Class ProfileTabTests
             End Sub)
     End Sub
 
+    ''' <summary>Opens another organization's request from the Browse tab, as a double-click on its row does, and works in its window until it is closed.</summary>
+    Friend Shared Sub OpenFromBrowse(maker As DradaNor.frmSelrodexProfile, title As String, work As Action(Of DradaNor.frmQuoteRequestDetail))
+        Open(maker, maker.tabBrowse)
+        Assert.True(Until(Function() Names(maker.lstBrowse).Contains(title)), maker.lblStatus.Text)
+        SelectRow(maker.lstBrowse, title)
+        AnswerNext(DialogResult.None,
+            Sub(dlg)
+                work(DirectCast(dlg, DradaNor.frmQuoteRequestDetail))
+                dlg.Close()
+            End Sub)
+        DoubleClick(maker.lstBrowse)
+    End Sub
+
     <Fact>
     Public Sub BrowseTabOpensAnotherOrgsRequestAndMyBidsListsTheBid()
         OnUiThread(
@@ -181,21 +191,15 @@ Public Class ProfileTabTests
                     PostRequest(buyer, "Walnut desk")
                 End Using
                 Using maker = Profile("Maker", verified:=True)
-                    Open(maker, maker.tabBrowse)
-                    Assert.True(Until(Function() Names(maker.lstBrowse).Contains("Walnut desk")), maker.lblStatus.Text)
-                    SelectRow(maker.lstBrowse, "Walnut desk")
                     StandIn.Server.Paid = True
                     Try
-                        AnswerNext(DialogResult.None,
-                            Sub(dlg)
-                                Dim detail = DirectCast(dlg, DradaNor.frmQuoteRequestDetail)
+                        OpenFromBrowse(maker, "Walnut desk",
+                            Sub(detail)
                                 detail.txtBidAmount.Text = "450"
                                 detail.txtBidLeadTime.Text = "10"
                                 Click(detail.cmdSubmitBid)
                                 Until(Function() detail.DataChanged)
-                                detail.Close()
                             End Sub)
-                        DoubleClick(maker.lstBrowse)
                     Finally
                         StandIn.Server.Paid = False
                     End Try

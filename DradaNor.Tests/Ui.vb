@@ -34,6 +34,9 @@ Friend Module Ui
                     Catch ex As Exception
                         failure = ex
                     Finally
+                        ' A dialog that a failed test waited for must not take the next test's.
+                        Dialogs.Pending.ForEach(Sub(t) t.Dispose())
+                        Dialogs.Pending.Clear()
                         done.Set()
                     End Try
                 End Sub)
@@ -51,6 +54,18 @@ Friend Module Ui
         Loop
         Return condition()
     End Function
+
+    ''' <summary>The first column of each row of a list.</summary>
+    Friend Function Names(list As ListView) As List(Of String)
+        Return list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToList()
+    End Function
+
+    ''' <summary>Selects the one row with this text, as a click on it would.</summary>
+    Friend Sub SelectRow(list As ListView, text As String)
+        list.SelectedItems.Clear()
+        list.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = text).Selected = True
+        Application.DoEvents()
+    End Sub
 
     ''' <summary>Clicks a control through its own OnClick, which raises its Click handlers.</summary>
     Friend Sub Click(control As Control)
@@ -94,10 +109,13 @@ Friend Module Ui
 End Module
 
 Friend Module Dialogs
+    Friend ReadOnly Pending As New List(Of Timer)
+
     ''' <summary>Answers the next message box or dialog that opens with the given result.</summary>
     Friend Sub AnswerNext(result As DialogResult, Optional fill As Action(Of Form) = Nothing)
         Dim known = Application.OpenForms.Cast(Of Form)().ToList()
         Dim timer As New Timer With {.Interval = 50}
+        Pending.Add(timer)
         AddHandler timer.Tick,
             Sub()
                 Dim opened = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) Not known.Contains(f) AndAlso f.Modal)

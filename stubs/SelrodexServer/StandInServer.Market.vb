@@ -56,7 +56,7 @@ Partial Public Class StandInServer
         If r.Seg(0) = "quote-files" Then
             Dim f = FindAny("quote-files", r.Seg(1))
             If r.Is("GET", "quote-files", "*") Then
-                If Not Nda(r, FindAny("quote-requests", f.Value(Of String)("request_public_id"))).Value(Of Boolean)("can_view_files") Then Throw New ApiError(403, "nda_required", "Sign the NDA first.")
+                If f.Value(Of String)("kind") <> "nda" AndAlso Not Nda(r, FindAny("quote-requests", f.Value(Of String)("request_public_id"))).Value(Of Boolean)("can_view_files") Then Throw New ApiError(403, "nda_required", "Sign the NDA first.")
                 Return FileOf(f)
             End If
             If r.Is("DELETE", "quote-files", "*") Then
@@ -110,7 +110,10 @@ Partial Public Class StandInServer
         f("scan_status") = "clean"
         f("request_public_id") = request("public_id")
         f("response_public_id") = response?("public_id")
-        Return MarketView(r, Add(r, "quote-files", f, "qfl_"))
+        Dim added = Add(r, "quote-files", f, "qfl_")
+        ' The requester's NDA document is the template that responders read and sign.
+        If response Is Nothing AndAlso f.Value(Of String)("kind") = "nda" Then request("nda_template_file_public_id") = added("public_id")
+        Return MarketView(r, added)
     End Function
 
     Private Function Response(r As Req, resp As JObject) As Object
