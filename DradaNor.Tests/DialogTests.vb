@@ -80,4 +80,91 @@ Public Class DialogTests
                 Assert.Equal("NDA signed", shown)
             End Sub)
     End Sub
+
+    ' Nothing in this program opens the client picker, the stock picker or the AI relief window:
+    ' the host opens them on the client that the program's start hands to the bridge.
+
+    <Fact>
+    Public Sub ClientPickerCreatesAClientAndAJobThroughTheQuickDialogs()
+        OnUiThread(
+            Sub()
+                Dim jobs As New List(Of String)
+                Using start = Started().Form, picker As New DradaNor.frmClientPicker(DradaNor.SelrodexBusinessIntegrationBridge.GetClient())
+                    AnswerNext(DialogResult.None,
+                        Sub(dlg)
+                            AnswerNext(DialogResult.None,
+                                Sub(quick)
+                                    Dim newClient = DirectCast(quick, DradaNor.frmQuickClient)
+                                    newClient.txtName.Text = "Acme"
+                                    newClient.txtEmail.Text = "acme@example.test"
+                                    Click(newClient.cmdOk)
+                                End Sub)
+                            Click(picker.cmdNewClient)
+                            Until(Function() picker.lstClients.SelectedItems.Count = 1 AndAlso picker.lstClients.SelectedItems(0).Text = "Acme")
+                            AnswerNext(DialogResult.None,
+                                Sub(quick)
+                                    Dim newJob = DirectCast(quick, DradaNor.frmQuickJob)
+                                    newJob.txtName.Text = "Gate"
+                                    newJob.txtRate.Text = "95"
+                                    Click(newJob.cmdOk)
+                                End Sub)
+                            Click(picker.cmdNewJob)
+                            Until(Function() Names(picker.lstJobs).Contains("Gate"))
+                            jobs.AddRange(Names(picker.lstJobs))
+                            Click(picker.cmdCancel)
+                        End Sub)
+                    picker.ShowDialog()
+                End Using
+                Assert.Equal({"Gate"}, jobs)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StockPickerPicksAnItem()
+        OnUiThread(
+            Sub()
+                Using start = Started().Form
+                    Dim client = DradaNor.SelrodexBusinessIntegrationBridge.GetClient()
+                    Task.Run(Function() client.Inventory.CreateItemAsync("Birch ply")).GetAwaiter().GetResult()
+                    Using picker As New DradaNor.frmStockPicker(client)
+                        AnswerNext(DialogResult.None,
+                            Sub(dlg)
+                                Until(Function() Names(picker.lstItems).Contains("Birch ply"))
+                                SelectRow(picker.lstItems, "Birch ply")
+                                Click(picker.cmdUse)
+                            End Sub)
+                        Assert.Equal(DialogResult.OK, picker.ShowDialog())
+                        Assert.Equal("Birch ply", picker.PickedItem.Name)
+                    End Using
+                End Using
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AiReliefGeneratesImagesAndCarvesTheChosenOne()
+        OnUiThread(
+            Sub()
+                Using start = Started().Form, relief As New DradaNor.frmAiRelief(DradaNor.SelrodexBusinessIntegrationBridge.GetClient())
+                    StandIn.Server.Paid = True
+                    Try
+                        AnswerNext(DialogResult.None,
+                            Sub(dlg)
+                                Until(Function() relief.cmdGenerateImages.Enabled)
+                                relief.txtPrompt.Text = "A leaping salmon"
+                                Click(relief.cmdGenerateImages)
+                                Until(Function() relief.picResult1.Image IsNot Nothing)
+                                Click(relief.picResult1)
+                                Click(relief.cmdGenerateRelief)
+                                Until(Function() Not relief.Visible)
+                                If relief.Visible Then relief.Close()
+                            End Sub)
+                        Assert.Equal(DialogResult.OK, relief.ShowDialog())
+                    Finally
+                        StandIn.Server.Paid = False
+                    End Try
+                    Assert.True(File.Exists(relief.ResultDepthPath))
+                    Assert.Equal("A leaping salmon", relief.ResultPrompt)
+                End Using
+            End Sub)
+    End Sub
 End Class
