@@ -90,4 +90,54 @@ Public Class BusinessImportTests
                 ImportsTwoAndRejectsTheNameless(file, "xlsx")
             End Sub)
     End Sub
+
+    ''' <summary>
+    ''' Rows the assistant read itself: one names a client already on the account and brings it a
+    ''' phone, one is new, one repeats the new one. After the import, undo takes it all back.
+    ''' </summary>
+    <Fact>
+    Public Sub RowsMatchTheAccountAndEachOtherAndTheImportIsUndone()
+        OnUiThread(
+            Sub()
+                Using form = Started().Form
+                    form.Show()
+                    Dim client = DradaNor.SelrodexBusinessIntegrationBridge.GetClient()
+                    Task.Run(Function() client.Clients.CreateAsync("Acme", Nothing, Nothing, "acme@example.test")).GetAwaiter().GetResult()
+
+                    Dim staged = Run("selrodex_business_stage_import", JObject.Parse(
+                        "{kind:'client', rows:[{display_name:'Acme', phone:'0400 111 111'}, {display_name:'Birch Co'}, {display_name:'birch co', email:'birch@example.test'}]}"), form)
+                    Assert.Equal({1, 1, 1}, {staged.Value(Of Integer)("new"), staged.Value(Of Integer)("update"), staged.Value(Of Integer)("duplicate_in_file")})
+
+                    AnswerNext(DialogResult.None, Sub(dlg) Click(DirectCast(dlg, DradaNor.frmImportPreview).cmdImport))
+                    Dim done = Run("selrodex_business_commit_import", New JObject From {{"import_id", staged("import_id")}}, form)
+                    Assert.Equal({1, 1}, {done.Value(Of Integer)("created"), done.Value(Of Integer)("updated")})
+                    Dim clients = Task.Run(Function() client.Clients.ListAsync()).Result
+                    Assert.Equal("0400 111 111", clients.Single(Function(c) c.DisplayName = "Acme").Phone)
+                    Assert.Equal("birch@example.test", clients.Single(Function(c) c.DisplayName = "Birch Co").Email)
+
+                    AnswerNext(DialogResult.Yes)
+                    Dim undone = Run("selrodex_business_undo_import", New JObject From {{"import_id", staged("import_id")}}, form)
+                    Assert.True(undone.Value(Of Boolean)("undone"), undone.ToString())
+                    Dim after = Task.Run(Function() client.Clients.ListAsync()).Result
+                    Assert.Equal("Acme", after.Single().DisplayName)
+                    Assert.True(String.IsNullOrEmpty(after.Single().Phone))
+                    Assert.Equal("already_undone", Run("selrodex_business_undo_import", New JObject From {{"import_id", staged("import_id")}}, form).Value(Of String)("error"))
+                End Using
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ToolsAnswerSignedOutAndBadArgumentsWithTheirErrors()
+        OnUiThread(
+            Sub()
+                Using form = Started().Form
+                    Assert.Equal("bad_kind", Run("selrodex_business_list", JObject.Parse("{kind:'boats'}"), form).Value(Of String)("error"))
+                    Assert.Equal("bad_arguments", Run("selrodex_read_table", New JObject(), form).Value(Of String)("error"))
+                    Assert.Equal("unknown_import", Run("selrodex_business_commit_import", JObject.Parse("{import_id:'imp-none'}"), form).Value(Of String)("error"))
+                    Dim client = DradaNor.SelrodexBusinessIntegrationBridge.GetClient()
+                    Task.Run(Function() client.Auth.SignOutAsync()).GetAwaiter().GetResult()
+                    Assert.Equal("not_signed_in", Run("selrodex_business_list", JObject.Parse("{kind:'client'}"), form).Value(Of String)("error"))
+                End Using
+            End Sub)
+    End Sub
 End Class

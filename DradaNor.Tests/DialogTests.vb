@@ -28,6 +28,36 @@ Public Class DialogTests
             End Sub)
     End Sub
 
+    ''' <summary>Short and mismatched passwords stop in the dialog; a wrong current one is refused by the server.</summary>
+    <Fact>
+    Public Sub ChangePasswordRefusesWhatItMust()
+        OnUiThread(
+            Sub()
+                Dim said As New List(Of String)
+                Using form = Started().Form
+                    form.Show()
+                    AnswerNext(DialogResult.None,
+                        Sub(dlg)
+                            Dim change = DirectCast(dlg, DradaNor.frmChangePassword)
+                            For Each attempt In {({"password1", "short", "short"}), ({"password1", "password2", "password3"}), ({"wrong-one", "password2", "password2"})}
+                                change.txtCur.Text = attempt(0)
+                                change.txtNew.Text = attempt(1)
+                                change.txtConfirm.Text = attempt(2)
+                                Click(change.btnChange)
+                                Until(Function() change.btnChange.Enabled AndAlso change.lblStatus.Text.Length > 0)
+                                said.Add(change.lblStatus.Text)
+                            Next
+                            change.Close()
+                        End Sub)
+                    Click(form.cmdChangePassword)
+                End Using
+                Assert.Equal("New password must be at least 8 characters.", said(0))
+                Assert.Equal("New password and confirmation do not match.", said(1))
+                Assert.NotEqual("", said(2))
+                Assert.DoesNotContain("Could not reach", said(2))
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub SettingsAddsATax()
         OnUiThread(
