@@ -20,10 +20,8 @@ Public Class BusinessImportTests
     ''' problem left out, clicks Import there, and checks what reached the server.
     ''' </summary>
     Private Shared Sub ImportsTwoAndRejectsTheNameless(file As String, format As String)
-        Dim start = Started()
-        Dim form = start.Form
-        form.Show()
-        Using form
+        Using form = Started().Form
+            form.Show()
             Dim read = Run("selrodex_read_table", New JObject From {{"path", file}}, form)
             Assert.Equal(format, read.Value(Of String)("format"))
             Assert.Equal(3, read.Value(Of Integer)("data_rows"))

@@ -6,9 +6,8 @@ Imports System.Windows.Forms
 ''' <summary>Drives the program's forms on one window thread, as a person would.</summary>
 Friend Module Ui
     Private ReadOnly Work As New Concurrent.BlockingCollection(Of Action)()
-    Private ReadOnly Worker As Threading.Thread = StartWorker()
 
-    Private Function StartWorker() As Threading.Thread
+    Sub New()
         Dim thread As New Threading.Thread(
             Sub()
                 For Each job In Work.GetConsumingEnumerable()
@@ -17,8 +16,7 @@ Friend Module Ui
             End Sub) With {.IsBackground = True}
         thread.SetApartmentState(Threading.ApartmentState.STA)
         thread.Start()
-        Return thread
-    End Function
+    End Sub
 
     ''' <summary>
     ''' Runs a test on the one thread that holds every window of the tests: under Mono, every
@@ -82,8 +80,7 @@ Friend Module Ui
     ''' it as they do in the program.
     ''' </summary>
     Friend Function Profile(Optional name As String = "Tester", Optional verified As Boolean = False) As DradaNor.frmSelrodexProfile
-        Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
-        Dim client = If(verified, VerifiedAsync(name), SignedUpAsync(name)).GetAwaiter().GetResult()
+        Dim client = Task.Run(Function() If(verified, VerifiedAsync(name), SignedUpAsync(name))).GetAwaiter().GetResult()
         Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         Dim form As New DradaNor.frmSelrodexProfile(client)
         form.Show()
