@@ -94,7 +94,7 @@ Public Class DialogTests
                 Using maker = Profile("Maker", verified:=True)
                     ProfileTabTests.OpenFromBrowse(maker, "Secret cabinet",
                         Sub(detail)
-                            Until(Function() detail.cmdSignNda.Enabled)
+                            Until(Function() detail.pnlNda.Visible AndAlso detail.cmdSignNda.Enabled)
                             AnswerNext(DialogResult.None,
                                 Sub(dlg)
                                     Dim sign = DirectCast(dlg, DradaNor.frmSignNda)
@@ -122,6 +122,7 @@ Public Class DialogTests
                 Using start = Started().Form, picker As New DradaNor.frmClientPicker(DradaNor.SelrodexBusinessIntegrationBridge.GetClient())
                     AnswerNext(DialogResult.None,
                         Sub(dlg)
+                            Until(Function() picker.lblStatus.Text = "0 client(s).")
                             AnswerNext(DialogResult.None,
                                 Sub(quick)
                                     Dim newClient = DirectCast(quick, DradaNor.frmQuickClient)
@@ -179,7 +180,7 @@ Public Class DialogTests
                     Try
                         AnswerNext(DialogResult.None,
                             Sub(dlg)
-                                Until(Function() relief.cmdGenerateImages.Enabled)
+                                Until(Function() relief.lblTokens.Text <> "Tokens: ..." AndAlso relief.cmdGenerateImages.Enabled)
                                 relief.txtPrompt.Text = "A leaping salmon"
                                 Click(relief.cmdGenerateImages)
                                 Until(Function() relief.picResult1.Image IsNot Nothing)
