@@ -9,7 +9,7 @@ Imports Newtonsoft.Json.Linq
 ''' host's assistant calls, on the client that the program's start hands to the bridge.
 ''' </summary>
 Public Class BusinessImportTests
-    Private Shared Function Run(tool As String, args As JObject, owner As Control) As JObject
+    Friend Shared Function Run(tool As String, args As JObject, owner As Control) As JObject
         Dim reply = BusinessImportTools.RunAsync(tool, args.ToString(), owner)
         Assert.True(Until(Function() reply.IsCompleted), tool)
         Return JObject.Parse(reply.Result)
@@ -56,9 +56,11 @@ Public Class BusinessImportTests
     Public Sub ACsvImportsThroughThePreview()
         OnUiThread(
             Sub()
-                Dim file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".csv")
-                IO.File.WriteAllText(file, "Name,Email,Phone" & vbLf & "Acme,acme@example.test,0400 111 111" & vbLf & ",nobody@example.test,0400 222 222" & vbLf & "Birch Co,birch@example.test,0400 333 333" & vbLf)
-                ImportsTwoAndRejectsTheNameless(file, "csv")
+                Using Subscribed()
+                    Dim file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".csv")
+                    IO.File.WriteAllText(file, "Name,Email,Phone" & vbLf & "Acme,acme@example.test,0400 111 111" & vbLf & ",nobody@example.test,0400 222 222" & vbLf & "Birch Co,birch@example.test,0400 333 333" & vbLf)
+                    ImportsTwoAndRejectsTheNameless(file, "csv")
+                End Using
             End Sub)
     End Sub
 
@@ -66,26 +68,28 @@ Public Class BusinessImportTests
     Public Sub AnXlsxImportsThroughThePreview()
         OnUiThread(
             Sub()
-                Dim file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xlsx")
-                Const main = "http://schemas.openxmlformats.org/spreadsheetml/2006/main"
-                Dim parts As New Dictionary(Of String, String) From {
-                    {"xl/workbook.xml", $"<workbook xmlns=""{main}"" xmlns:r=""http://schemas.openxmlformats.org/officeDocument/2006/relationships""><sheets><sheet name=""Clients"" sheetId=""1"" r:id=""rId1""/></sheets></workbook>"},
-                    {"xl/_rels/workbook.xml.rels", "<Relationships xmlns=""http://schemas.openxmlformats.org/package/2006/relationships""><Relationship Id=""rId1"" Target=""worksheets/sheet1.xml""/></Relationships>"},
-                    {"xl/sharedStrings.xml", $"<sst xmlns=""{main}""><si><t>Name</t></si><si><t>Email</t></si><si><t>Phone</t></si><si><t>Acme</t></si><si><t>Birch Co</t></si><si><t>0400 000 000</t></si></sst>"},
-                    {"xl/worksheets/sheet1.xml", $"<worksheet xmlns=""{main}""><sheetData>" &
-                        "<row r=""1""><c r=""A1"" t=""s""><v>0</v></c><c r=""B1"" t=""s""><v>1</v></c><c r=""C1"" t=""s""><v>2</v></c></row>" &
-                        "<row r=""2""><c r=""A2"" t=""s""><v>3</v></c><c r=""B2"" t=""inlineStr""><is><t>acme@example.test</t></is></c><c r=""C2"" t=""s""><v>5</v></c></row>" &
-                        "<row r=""3""><c r=""B3"" t=""inlineStr""><is><t>nobody@example.test</t></is></c><c r=""C3"" t=""s""><v>5</v></c></row>" &
-                        "<row r=""4""><c r=""A4"" t=""s""><v>4</v></c><c r=""B4"" t=""inlineStr""><is><t>birch@example.test</t></is></c><c r=""C4"" t=""s""><v>5</v></c></row>" &
-                        "</sheetData></worksheet>"}}
-                Using zip = ZipFile.Open(file, ZipArchiveMode.Create)
-                    For Each part In parts
-                        Using writer As New StreamWriter(zip.CreateEntry(part.Key).Open())
-                            writer.Write(part.Value)
-                        End Using
-                    Next
+                Using Subscribed()
+                    Dim file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xlsx")
+                    Const main = "http://schemas.openxmlformats.org/spreadsheetml/2006/main"
+                    Dim parts As New Dictionary(Of String, String) From {
+                        {"xl/workbook.xml", $"<workbook xmlns=""{main}"" xmlns:r=""http://schemas.openxmlformats.org/officeDocument/2006/relationships""><sheets><sheet name=""Clients"" sheetId=""1"" r:id=""rId1""/></sheets></workbook>"},
+                        {"xl/_rels/workbook.xml.rels", "<Relationships xmlns=""http://schemas.openxmlformats.org/package/2006/relationships""><Relationship Id=""rId1"" Target=""worksheets/sheet1.xml""/></Relationships>"},
+                        {"xl/sharedStrings.xml", $"<sst xmlns=""{main}""><si><t>Name</t></si><si><t>Email</t></si><si><t>Phone</t></si><si><t>Acme</t></si><si><t>Birch Co</t></si><si><t>0400 000 000</t></si></sst>"},
+                        {"xl/worksheets/sheet1.xml", $"<worksheet xmlns=""{main}""><sheetData>" &
+                            "<row r=""1""><c r=""A1"" t=""s""><v>0</v></c><c r=""B1"" t=""s""><v>1</v></c><c r=""C1"" t=""s""><v>2</v></c></row>" &
+                            "<row r=""2""><c r=""A2"" t=""s""><v>3</v></c><c r=""B2"" t=""inlineStr""><is><t>acme@example.test</t></is></c><c r=""C2"" t=""s""><v>5</v></c></row>" &
+                            "<row r=""3""><c r=""B3"" t=""inlineStr""><is><t>nobody@example.test</t></is></c><c r=""C3"" t=""s""><v>5</v></c></row>" &
+                            "<row r=""4""><c r=""A4"" t=""s""><v>4</v></c><c r=""B4"" t=""inlineStr""><is><t>birch@example.test</t></is></c><c r=""C4"" t=""s""><v>5</v></c></row>" &
+                            "</sheetData></worksheet>"}}
+                    Using zip = ZipFile.Open(file, ZipArchiveMode.Create)
+                        For Each part In parts
+                            Using writer As New StreamWriter(zip.CreateEntry(part.Key).Open())
+                                writer.Write(part.Value)
+                            End Using
+                        Next
+                    End Using
+                    ImportsTwoAndRejectsTheNameless(file, "xlsx")
                 End Using
-                ImportsTwoAndRejectsTheNameless(file, "xlsx")
             End Sub)
     End Sub
 
@@ -97,29 +101,31 @@ Public Class BusinessImportTests
     Public Sub RowsMatchTheAccountAndEachOtherAndTheImportIsUndone()
         OnUiThread(
             Sub()
-                Using form = Started().Form
-                    form.Show()
-                    Dim client = DradaNor.SelrodexBusinessIntegrationBridge.GetClient()
-                    Task.Run(Function() client.Clients.CreateAsync("Acme", Nothing, Nothing, "acme@example.test")).GetAwaiter().GetResult()
+                Using Subscribed()
+                    Using form = Started().Form
+                        form.Show()
+                        Dim client = DradaNor.SelrodexBusinessIntegrationBridge.GetClient()
+                        Task.Run(Function() client.Clients.CreateAsync("Acme", Nothing, Nothing, "acme@example.test")).GetAwaiter().GetResult()
 
-                    Dim staged = Run("selrodex_business_stage_import", JObject.Parse(
-                        "{kind:'client', rows:[{display_name:'Acme', phone:'0400 111 111'}, {display_name:'Birch Co'}, {display_name:'birch co', email:'birch@example.test'}]}"), form)
-                    Assert.Equal({1, 1, 1}, {staged.Value(Of Integer)("new"), staged.Value(Of Integer)("update"), staged.Value(Of Integer)("duplicate_in_file")})
+                        Dim staged = Run("selrodex_business_stage_import", JObject.Parse(
+                            "{kind:'client', rows:[{display_name:'Acme', phone:'0400 111 111'}, {display_name:'Birch Co'}, {display_name:'birch co', email:'birch@example.test'}]}"), form)
+                        Assert.Equal({1, 1, 1}, {staged.Value(Of Integer)("new"), staged.Value(Of Integer)("update"), staged.Value(Of Integer)("duplicate_in_file")})
 
-                    AnswerNext(DialogResult.None, Sub(dlg) Click(DirectCast(dlg, DradaNor.frmImportPreview).cmdImport))
-                    Dim done = Run("selrodex_business_commit_import", New JObject From {{"import_id", staged("import_id")}}, form)
-                    Assert.Equal({1, 1}, {done.Value(Of Integer)("created"), done.Value(Of Integer)("updated")})
-                    Dim clients = Task.Run(Function() client.Clients.ListAsync()).Result
-                    Assert.Equal("0400 111 111", clients.Single(Function(c) c.DisplayName = "Acme").Phone)
-                    Assert.Equal("birch@example.test", clients.Single(Function(c) c.DisplayName = "Birch Co").Email)
+                        AnswerNext(DialogResult.None, Sub(dlg) Click(DirectCast(dlg, DradaNor.frmImportPreview).cmdImport))
+                        Dim done = Run("selrodex_business_commit_import", New JObject From {{"import_id", staged("import_id")}}, form)
+                        Assert.Equal({1, 1}, {done.Value(Of Integer)("created"), done.Value(Of Integer)("updated")})
+                        Dim clients = Task.Run(Function() client.Clients.ListAsync()).Result
+                        Assert.Equal("0400 111 111", clients.Single(Function(c) c.DisplayName = "Acme").Phone)
+                        Assert.Equal("birch@example.test", clients.Single(Function(c) c.DisplayName = "Birch Co").Email)
 
-                    AnswerNext(DialogResult.Yes)
-                    Dim undone = Run("selrodex_business_undo_import", New JObject From {{"import_id", staged("import_id")}}, form)
-                    Assert.True(undone.Value(Of Boolean)("undone"), undone.ToString())
-                    Dim after = Task.Run(Function() client.Clients.ListAsync()).Result
-                    Assert.Equal("Acme", after.Single().DisplayName)
-                    Assert.True(String.IsNullOrEmpty(after.Single().Phone))
-                    Assert.Equal("already_undone", Run("selrodex_business_undo_import", New JObject From {{"import_id", staged("import_id")}}, form).Value(Of String)("error"))
+                        AnswerNext(DialogResult.Yes)
+                        Dim undone = Run("selrodex_business_undo_import", New JObject From {{"import_id", staged("import_id")}}, form)
+                        Assert.True(undone.Value(Of Boolean)("undone"), undone.ToString())
+                        Dim after = Task.Run(Function() client.Clients.ListAsync()).Result
+                        Assert.Equal("Acme", after.Single().DisplayName)
+                        Assert.True(String.IsNullOrEmpty(after.Single().Phone))
+                        Assert.Equal("already_undone", Run("selrodex_business_undo_import", New JObject From {{"import_id", staged("import_id")}}, form).Value(Of String)("error"))
+                    End Using
                 End Using
             End Sub)
     End Sub

@@ -62,22 +62,24 @@ Public Class DialogTests
     Public Sub SettingsAddsATax()
         OnUiThread(
             Sub()
-                Dim taxes As New List(Of String)
-                Using form = Profile()
-                    AnswerNext(DialogResult.None,
-                        Sub(dlg)
-                            Dim settings = DirectCast(dlg, DradaNor.frmSettings)
-                            Click(settings.cmdAddTax)
-                            settings.txtTaxName.Text = "GST"
-                            settings.numTaxRate.Value = 10
-                            Click(settings.cmdTaxSave)
-                            Until(Function() Names(settings.lstTaxes).Contains("GST"))
-                            taxes.AddRange(Names(settings.lstTaxes))
-                            Click(settings.cmdSettingsClose)
-                        End Sub)
-                    Click(form.cmdSettings)
+                Using Subscribed()
+                    Dim taxes As New List(Of String)
+                    Using form = Profile()
+                        AnswerNext(DialogResult.None,
+                            Sub(dlg)
+                                Dim settings = DirectCast(dlg, DradaNor.frmSettings)
+                                Click(settings.cmdAddTax)
+                                settings.txtTaxName.Text = "GST"
+                                settings.numTaxRate.Value = 10
+                                Click(settings.cmdTaxSave)
+                                Until(Function() Names(settings.lstTaxes).Contains("GST"))
+                                taxes.AddRange(Names(settings.lstTaxes))
+                                Click(settings.cmdSettingsClose)
+                            End Sub)
+                        Click(form.cmdSettings)
+                    End Using
+                    Assert.Equal({"GST"}, taxes)
                 End Using
-                Assert.Equal({"GST"}, taxes)
             End Sub)
     End Sub
 
@@ -85,29 +87,31 @@ Public Class DialogTests
     Public Sub SignNdaFromARequestSignsIt()
         OnUiThread(
             Sub()
-                Dim nda = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".pdf")
-                File.WriteAllText(nda, "Mutual NDA")
-                Using buyer = Profile("Buyer", verified:=True)
-                    ProfileTabTests.PostRequest(buyer, "Secret cabinet", nda)
+                Using Subscribed()
+                    Dim nda = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".pdf")
+                    File.WriteAllText(nda, "Mutual NDA")
+                    Using buyer = Profile("Buyer", verified:=True)
+                        ProfileTabTests.PostRequest(buyer, "Secret cabinet", nda)
+                    End Using
+                    Dim shown As String = Nothing
+                    Using maker = Profile("Maker", verified:=True)
+                        ProfileTabTests.OpenFromBrowse(maker, "Secret cabinet",
+                            Sub(detail)
+                                Until(Function() detail.pnlNda.Visible AndAlso detail.cmdSignNda.Enabled)
+                                AnswerNext(DialogResult.None,
+                                    Sub(dlg)
+                                        Dim sign = DirectCast(dlg, DradaNor.frmSignNda)
+                                        sign.txtLegal.Text = "Max Maker"
+                                        sign.chkAgree.Checked = True
+                                        Click(sign.cmdSign)
+                                    End Sub)
+                                Click(detail.cmdSignNda)
+                                Until(Function() detail.lblNdaTitle.Text = "NDA signed")
+                                shown = detail.lblNdaTitle.Text
+                            End Sub)
+                    End Using
+                    Assert.Equal("NDA signed", shown)
                 End Using
-                Dim shown As String = Nothing
-                Using maker = Profile("Maker", verified:=True)
-                    ProfileTabTests.OpenFromBrowse(maker, "Secret cabinet",
-                        Sub(detail)
-                            Until(Function() detail.pnlNda.Visible AndAlso detail.cmdSignNda.Enabled)
-                            AnswerNext(DialogResult.None,
-                                Sub(dlg)
-                                    Dim sign = DirectCast(dlg, DradaNor.frmSignNda)
-                                    sign.txtLegal.Text = "Max Maker"
-                                    sign.chkAgree.Checked = True
-                                    Click(sign.cmdSign)
-                                End Sub)
-                            Click(detail.cmdSignNda)
-                            Until(Function() detail.lblNdaTitle.Text = "NDA signed")
-                            shown = detail.lblNdaTitle.Text
-                        End Sub)
-                End Using
-                Assert.Equal("NDA signed", shown)
             End Sub)
     End Sub
 
@@ -118,35 +122,37 @@ Public Class DialogTests
     Public Sub ClientPickerCreatesAClientAndAJobThroughTheQuickDialogs()
         OnUiThread(
             Sub()
-                Dim jobs As New List(Of String)
-                Using start = Started().Form, picker As New DradaNor.frmClientPicker(DradaNor.SelrodexBusinessIntegrationBridge.GetClient())
-                    AnswerNext(DialogResult.None,
-                        Sub(dlg)
-                            Until(Function() picker.lblStatus.Text = "0 client(s).")
-                            AnswerNext(DialogResult.None,
-                                Sub(quick)
-                                    Dim newClient = DirectCast(quick, DradaNor.frmQuickClient)
-                                    newClient.txtName.Text = "Acme"
-                                    newClient.txtEmail.Text = "acme@example.test"
-                                    Click(newClient.cmdOk)
-                                End Sub)
-                            Click(picker.cmdNewClient)
-                            Until(Function() picker.lstClients.SelectedItems.Count = 1 AndAlso picker.lstClients.SelectedItems(0).Text = "Acme")
-                            AnswerNext(DialogResult.None,
-                                Sub(quick)
-                                    Dim newJob = DirectCast(quick, DradaNor.frmQuickJob)
-                                    newJob.txtName.Text = "Gate"
-                                    newJob.txtRate.Text = "95"
-                                    Click(newJob.cmdOk)
-                                End Sub)
-                            Click(picker.cmdNewJob)
-                            Until(Function() Names(picker.lstJobs).Contains("Gate"))
-                            jobs.AddRange(Names(picker.lstJobs))
-                            Click(picker.cmdCancel)
-                        End Sub)
-                    picker.ShowDialog()
+                Using Subscribed()
+                    Dim jobs As New List(Of String)
+                    Using start = Started().Form, picker As New DradaNor.frmClientPicker(DradaNor.SelrodexBusinessIntegrationBridge.GetClient())
+                        AnswerNext(DialogResult.None,
+                            Sub(dlg)
+                                Until(Function() picker.lblStatus.Text = "0 client(s).")
+                                AnswerNext(DialogResult.None,
+                                    Sub(quick)
+                                        Dim newClient = DirectCast(quick, DradaNor.frmQuickClient)
+                                        newClient.txtName.Text = "Acme"
+                                        newClient.txtEmail.Text = "acme@example.test"
+                                        Click(newClient.cmdOk)
+                                    End Sub)
+                                Click(picker.cmdNewClient)
+                                Until(Function() picker.lstClients.SelectedItems.Count = 1 AndAlso picker.lstClients.SelectedItems(0).Text = "Acme")
+                                AnswerNext(DialogResult.None,
+                                    Sub(quick)
+                                        Dim newJob = DirectCast(quick, DradaNor.frmQuickJob)
+                                        newJob.txtName.Text = "Gate"
+                                        newJob.txtRate.Text = "95"
+                                        Click(newJob.cmdOk)
+                                    End Sub)
+                                Click(picker.cmdNewJob)
+                                Until(Function() Names(picker.lstJobs).Contains("Gate"))
+                                jobs.AddRange(Names(picker.lstJobs))
+                                Click(picker.cmdCancel)
+                            End Sub)
+                        picker.ShowDialog()
+                    End Using
+                    Assert.Equal({"Gate"}, jobs)
                 End Using
-                Assert.Equal({"Gate"}, jobs)
             End Sub)
     End Sub
 
@@ -154,18 +160,20 @@ Public Class DialogTests
     Public Sub StockPickerPicksAnItem()
         OnUiThread(
             Sub()
-                Using start = Started().Form
-                    Dim client = DradaNor.SelrodexBusinessIntegrationBridge.GetClient()
-                    Task.Run(Function() client.Inventory.CreateItemAsync("Birch ply")).GetAwaiter().GetResult()
-                    Using picker As New DradaNor.frmStockPicker(client)
-                        AnswerNext(DialogResult.None,
-                            Sub(dlg)
-                                Until(Function() Names(picker.lstItems).Contains("Birch ply"))
-                                SelectRow(picker.lstItems, "Birch ply")
-                                Click(picker.cmdUse)
-                            End Sub)
-                        Assert.Equal(DialogResult.OK, picker.ShowDialog())
-                        Assert.Equal("Birch ply", picker.PickedItem.Name)
+                Using Subscribed()
+                    Using start = Started().Form
+                        Dim client = DradaNor.SelrodexBusinessIntegrationBridge.GetClient()
+                        Task.Run(Function() client.Inventory.CreateItemAsync("Birch ply")).GetAwaiter().GetResult()
+                        Using picker As New DradaNor.frmStockPicker(client)
+                            AnswerNext(DialogResult.None,
+                                Sub(dlg)
+                                    Until(Function() Names(picker.lstItems).Contains("Birch ply"))
+                                    SelectRow(picker.lstItems, "Birch ply")
+                                    Click(picker.cmdUse)
+                                End Sub)
+                            Assert.Equal(DialogResult.OK, picker.ShowDialog())
+                            Assert.Equal("Birch ply", picker.PickedItem.Name)
+                        End Using
                     End Using
                 End Using
             End Sub)
@@ -175,9 +183,8 @@ Public Class DialogTests
     Public Sub AiReliefGeneratesImagesAndCarvesTheChosenOne()
         OnUiThread(
             Sub()
-                Using start = Started().Form, relief As New DradaNor.frmAiRelief(DradaNor.SelrodexBusinessIntegrationBridge.GetClient())
-                    StandIn.Server.Paid = True
-                    Try
+                Using Subscribed()
+                    Using start = Started().Form, relief As New DradaNor.frmAiRelief(DradaNor.SelrodexBusinessIntegrationBridge.GetClient())
                         AnswerNext(DialogResult.None,
                             Sub(dlg)
                                 Until(Function() relief.lblTokens.Text <> "Tokens: ..." AndAlso relief.cmdGenerateImages.Enabled)
@@ -190,11 +197,9 @@ Public Class DialogTests
                                 If relief.Visible Then relief.Close()
                             End Sub)
                         Assert.Equal(DialogResult.OK, relief.ShowDialog())
-                    Finally
-                        StandIn.Server.Paid = False
-                    End Try
-                    Assert.True(File.Exists(relief.ResultDepthPath))
-                    Assert.Equal("A leaping salmon", relief.ResultPrompt)
+                        Assert.True(File.Exists(relief.ResultDepthPath))
+                        Assert.Equal("A leaping salmon", relief.ResultPrompt)
+                    End Using
                 End Using
             End Sub)
     End Sub

@@ -1,4 +1,5 @@
 Imports System.Windows.Forms
+Imports Newtonsoft.Json.Linq
 Imports Selrodex.Business.Client
 
 ''' <summary>Each tab of the profile window lists, creates and changes data through its own handlers.</summary>
@@ -21,9 +22,11 @@ Public Class ProfileTabTests
     Public Sub StockTabCreatesAndRenames()
         OnUiThread(
             Sub()
-                Using form = Profile()
-                    Open(form, form.tabStock)
-                    CreateAndRename(form.lstStock, form.cmdAddStock, form.cmdStockSave, form.txtStockName, form.lblStockEditStatus, "Birch ply")
+                Using Subscribed()
+                    Using form = Profile()
+                        Open(form, form.tabStock)
+                        CreateAndRename(form.lstStock, form.cmdAddStock, form.cmdStockSave, form.txtStockName, form.lblStockEditStatus, "Birch ply")
+                    End Using
                 End Using
             End Sub)
     End Sub
@@ -32,9 +35,11 @@ Public Class ProfileTabTests
     Public Sub ProductsTabCreatesAndRenames()
         OnUiThread(
             Sub()
-                Using form = Profile()
-                    Open(form, form.tabProducts)
-                    CreateAndRename(form.lstProducts, form.cmdAddProduct, form.cmdProductSave, form.txtProductName, form.lblProductEditStatus, "Sign", Sub() form.txtProductPrice.Text = "12.50")
+                Using Subscribed()
+                    Using form = Profile()
+                        Open(form, form.tabProducts)
+                        CreateAndRename(form.lstProducts, form.cmdAddProduct, form.cmdProductSave, form.txtProductName, form.lblProductEditStatus, "Sign", Sub() form.txtProductPrice.Text = "12.50")
+                    End Using
                 End Using
             End Sub)
     End Sub
@@ -43,9 +48,11 @@ Public Class ProfileTabTests
     Public Sub SuppliersTabCreatesAndRenames()
         OnUiThread(
             Sub()
-                Using form = Profile()
-                    Open(form, form.tabSuppliersList)
-                    CreateAndRename(form.lstSuppliers, form.cmdAddSupplier, form.cmdSupplierSave, form.txtSupName, form.lblSupplierEditStatus, "Timber Co", Sub() form.txtSupEmail.Text = "sales@timber.test")
+                Using Subscribed()
+                    Using form = Profile()
+                        Open(form, form.tabSuppliersList)
+                        CreateAndRename(form.lstSuppliers, form.cmdAddSupplier, form.cmdSupplierSave, form.txtSupName, form.lblSupplierEditStatus, "Timber Co", Sub() form.txtSupEmail.Text = "sales@timber.test")
+                    End Using
                 End Using
             End Sub)
     End Sub
@@ -54,9 +61,11 @@ Public Class ProfileTabTests
     Public Sub EquipmentTabCreatesAndRenames()
         OnUiThread(
             Sub()
-                Using form = Profile()
-                    Open(form, form.tabEquipment)
-                    CreateAndRename(form.lstEquipment, form.cmdAddEquipment, form.cmdEquipmentSave, form.txtEqName, form.lblEquipmentEditStatus, "Router")
+                Using Subscribed()
+                    Using form = Profile()
+                        Open(form, form.tabEquipment)
+                        CreateAndRename(form.lstEquipment, form.cmdAddEquipment, form.cmdEquipmentSave, form.txtEqName, form.lblEquipmentEditStatus, "Router")
+                    End Using
                 End Using
             End Sub)
     End Sub
@@ -65,9 +74,11 @@ Public Class ProfileTabTests
     Public Sub JobsTabCreatesAndRenames()
         OnUiThread(
             Sub()
-                Using form = Profile()
-                    Open(form, form.tabJobs)
-                    CreateAndRename(form.lstJobs, form.cmdAddJob, form.cmdJobSave, form.txtJobName, form.lblJobEditStatus, "Gate")
+                Using Subscribed()
+                    Using form = Profile()
+                        Open(form, form.tabJobs)
+                        CreateAndRename(form.lstJobs, form.cmdAddJob, form.cmdJobSave, form.txtJobName, form.lblJobEditStatus, "Gate")
+                    End Using
                 End Using
             End Sub)
     End Sub
@@ -76,24 +87,43 @@ Public Class ProfileTabTests
     Public Sub ClientsTabCreatesRenamesAndArchives()
         OnUiThread(
             Sub()
-                Using form = Profile()
-                    Open(form, form.tabClients)
-                    Click(form.cmdAddClient)
-                    form.txtClientName.Text = "Acme"
-                    form.txtClientEmail.Text = "acme@example.test"
-                    Click(form.cmdClientSave)
-                    Assert.True(Until(Function() Names(form.lstClients).Contains("Acme")), form.lblStatus.Text & "|" & String.Join(",", Names(form.lstClients)))
+                Using Subscribed()
+                    Using form = Profile()
+                        Open(form, form.tabClients)
+                        Click(form.cmdAddClient)
+                        form.txtClientName.Text = "Acme"
+                        form.txtClientEmail.Text = "acme@example.test"
+                        Click(form.cmdClientSave)
+                        Assert.True(Until(Function() Names(form.lstClients).Contains("Acme")), form.lblStatus.Text & "|" & String.Join(",", Names(form.lstClients)))
 
-                    SelectRow(form.lstClients, "Acme")
-                    form.txtClientName.Text = "Acme Pty"
-                    Click(form.cmdClientSave)
-                    Assert.True(Until(Function() Names(form.lstClients).Contains("Acme Pty")), form.lblClientEditStatus.Text)
+                        SelectRow(form.lstClients, "Acme")
+                        form.txtClientName.Text = "Acme Pty"
+                        Click(form.cmdClientSave)
+                        Assert.True(Until(Function() Names(form.lstClients).Contains("Acme Pty")), form.lblClientEditStatus.Text)
 
-                    SelectRow(form.lstClients, "Acme Pty")
-                    AnswerNext(DialogResult.Yes)
-                    Click(form.cmdClientArchive)
-                    Assert.True(Until(Function() form.lblClientEditStatus.Text = "Archived."), form.lblClientEditStatus.Text)
-                    Assert.DoesNotContain("Acme Pty", Names(form.lstClients))
+                        SelectRow(form.lstClients, "Acme Pty")
+                        AnswerNext(DialogResult.Yes)
+                        Click(form.cmdClientArchive)
+                        Assert.True(Until(Function() form.lblClientEditStatus.Text = "Archived."), form.lblClientEditStatus.Text)
+                        Assert.DoesNotContain("Acme Pty", Names(form.lstClients))
+                    End Using
+                End Using
+            End Sub)
+    End Sub
+
+    ''' <summary>Without a plan, a Business tab and a Business Plus tab show their upgrade card, and the import tools say a plan is needed.</summary>
+    <Fact>
+    Public Sub WithoutAPlanThePaidAreasShowTheirGate()
+        OnUiThread(
+            Sub()
+                Using form = Started().Form
+                    form.Show()
+                    For Each gated In {(form.tabClients, "BUSINESS PLAN REQUIRED"), (form.tabEquipment, "BUSINESS PLUS REQUIRED")}
+                        Open(form, gated.Item1)
+                        Assert.True(Until(Function() gated.Item1.Controls.Find("lblKicker", True).Any(Function(k) k.Visible AndAlso k.Text = gated.Item2)), form.lblStatus.Text)
+                    Next
+                    Dim reply = BusinessImportTests.Run("selrodex_business_stage_import", JObject.Parse("{kind:'client', rows:[{display_name:'Acme'}]}"), form)
+                    Assert.Equal("business_plan_required", reply.Value(Of String)("error"))
                 End Using
             End Sub)
     End Sub
@@ -113,11 +143,13 @@ Public Class ProfileTabTests
     Public Sub TeamTabInvitesAMember()
         OnUiThread(
             Sub()
-                Using form = Profile()
-                    Open(form, form.tabTeam)
-                    form.txtInviteEmail.Text = "new.member@example.test"
-                    Click(form.cmdInviteSend)
-                    Assert.True(Until(Function() form.lstTeam.Items.Cast(Of ListViewItem)().Any(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Any(Function(s) s.Text = "new.member@example.test"))), form.lblTeamEditStatus.Text)
+                Using Subscribed()
+                    Using form = Profile()
+                        Open(form, form.tabTeam)
+                        form.txtInviteEmail.Text = "new.member@example.test"
+                        Click(form.cmdInviteSend)
+                        Assert.True(Until(Function() form.lstTeam.Items.Cast(Of ListViewItem)().Any(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Any(Function(s) s.Text = "new.member@example.test"))), form.lblTeamEditStatus.Text)
+                    End Using
                 End Using
             End Sub)
     End Sub
@@ -187,12 +219,11 @@ Public Class ProfileTabTests
     Public Sub BrowseTabOpensAnotherOrgsRequestAndMyBidsListsTheBid()
         OnUiThread(
             Sub()
-                Using buyer = Profile("Buyer", verified:=True)
-                    PostRequest(buyer, "Walnut desk")
-                End Using
-                Using maker = Profile("Maker", verified:=True)
-                    StandIn.Server.Paid = True
-                    Try
+                Using Subscribed()
+                    Using buyer = Profile("Buyer", verified:=True)
+                        PostRequest(buyer, "Walnut desk")
+                    End Using
+                    Using maker = Profile("Maker", verified:=True)
                         OpenFromBrowse(maker, "Walnut desk",
                             Sub(detail)
                                 detail.txtBidAmount.Text = "450"
@@ -200,11 +231,9 @@ Public Class ProfileTabTests
                                 Click(detail.cmdSubmitBid)
                                 Until(Function() detail.DataChanged)
                             End Sub)
-                    Finally
-                        StandIn.Server.Paid = False
-                    End Try
-                    Open(maker, maker.tabMyBids)
-                    Assert.True(Until(Function() maker.lstMyBids.Items.Count = 1), maker.lblStatus.Text)
+                        Open(maker, maker.tabMyBids)
+                        Assert.True(Until(Function() maker.lstMyBids.Items.Count = 1), maker.lblStatus.Text)
+                    End Using
                 End Using
             End Sub)
     End Sub

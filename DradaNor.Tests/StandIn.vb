@@ -17,6 +17,22 @@ Friend Module StandIn
         BaseUri = New Uri($"http://127.0.0.1:{port}/")
     End Sub
 
+    ''' <summary>
+    ''' The paid plan for one test's work, as an account that has subscribed has it, until the
+    ''' result is disposed; the tests run one at a time.
+    ''' </summary>
+    Friend Function Subscribed() As IDisposable
+        Server.Paid = True
+        Return New Unsubscribe()
+    End Function
+
+    Private Class Unsubscribe
+        Implements IDisposable
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Server.Paid = False
+        End Sub
+    End Class
+
     ''' <summary>A client signed up as a new account of its own organization.</summary>
     Friend Async Function SignedUpAsync(Optional name As String = "Tester") As Task(Of SelrodexBusinessClient)
         Dim client As New SelrodexBusinessClient(BaseUri, New Auth.InMemoryTokenStore())

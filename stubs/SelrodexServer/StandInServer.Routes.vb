@@ -26,8 +26,29 @@ Partial Public Class StandInServer
         {"country", "location_country"}, {"region", "location_region"}, {"item_type", "item_type"},
         {"category", "category"}, {"status", "status"}}
 
+    ''' <summary>The areas of the Business plan, by the head of their path.</summary>
+    Private Shared ReadOnly BusinessAreas As String() = {"clients", "jobs", "job-files", "inventory", "products", "taxes", "imports"}
+
+    ''' <summary>
+    ''' The plan gates: without a paid plan, the Business areas, browsing and bidding answer 402
+    ''' business_plan_required; equipment, team management and importing equipment answer
+    ''' business_plus_required. Joining a team by its invitation is open to every account.
+    ''' </summary>
+    Private Sub Gate(r As Req)
+        If Paid Then Return
+        Dim head = r.Seg(0)
+        If head = "equipment" OrElse head = "team" AndAlso Not r.Is("POST", "team", "invitations", "accept") OrElse
+           r.Is("POST", "imports") AndAlso If(TryCast(r.Body("rows"), JArray), New JArray()).Any(Function(x) x.Value(Of String)("kind") = "equipment") Then
+            Throw New ApiError(402, "business_plus_required", "This needs the Business Plus plan.")
+        End If
+        If BusinessAreas.Contains(head) OrElse r.Is("GET", "quote-requests", "browse") OrElse r.Is("POST", "quote-requests", "*", "responses") OrElse r.Is("GET", "quote-responses") Then
+            Throw New ApiError(402, "business_plan_required", "This needs a Business plan.")
+        End If
+    End Sub
+
     Private Function Route(r As Req) As Object
         If r.Seg.Length = 0 Then Throw NotFound()
+        Gate(r)
         Dim head = r.Seg(0)
         Select Case head
             Case "auth" : Return Auth(r)

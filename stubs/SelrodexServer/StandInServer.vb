@@ -4,7 +4,8 @@
 ' errors in the {"error":{"code","message"}} envelope that the library reads.
 ' Sign-in is a plain stand-in: tokens for accounts registered here; the mails of the real service
 ' (verification and reset tokens) are written to the console. Billing answers unpaid: no plan, no
-' AI tokens, no support credits, checkout not configured. Only the tests set Paid.
+' AI tokens, no support credits, checkout not configured, and the paid areas answer 402 (Gate).
+' Only the tests set Paid.
 Imports System.IO
 Imports System.Net
 Imports System.Security.Cryptography
@@ -18,7 +19,7 @@ Partial Public Class StandInServer
     Private ReadOnly _file As String
     Private ReadOnly _db As JObject
 
-    ''' <summary>A paid plan with AI tokens. Nothing in the stand-in sets it; only the tests do.</summary>
+    ''' <summary>A paid plan (Business Plus) with AI tokens. Nothing in the stand-in sets it; only the tests do.</summary>
     Friend Paid As Boolean
 
     Public Sub New(port As Integer, Optional dataFolder As String = Nothing)
