@@ -136,15 +136,21 @@ Public Class ClientTests
         Using Subscribed()
             Dim buyer = Await SignedUpAsync("Buyer")
             Dim maker = Await SignedUpAsync("Maker")
-            Dim request = Await buyer.Marketplace.Requests.CreateAsync("Laser cut", "Ten plates", locationCountry:="AU", ndaRequired:=True)
-            Assert.Contains(Await maker.Marketplace.Requests.BrowseAsync(country:="AU"), Function(q) q.PublicId = request.PublicId)
+            Dim request = Await buyer.Marketplace.Requests.CreateAsync("Laser cut", "Ten plates", locationCountry:="AU", capabilityTags:={"laser"}, ndaRequired:=True)
+            Assert.Contains(Await maker.Marketplace.Requests.BrowseAsync(country:="AU", capabilityTag:="Laser"), Function(q) q.PublicId = request.PublicId)
             Await Assert.ThrowsAsync(Of SelrodexApiException)(Function() maker.Marketplace.Responses.SubmitAsync(request.PublicId, 50000, "AUD", 5, "Can do"))
             Assert.True((Await maker.Marketplace.Ndas.SignAsync(request.PublicId, "Maker Pty Ltd")).CanSubmitQuote)
             Dim quote = Await maker.Marketplace.Responses.SubmitAsync(request.PublicId, 50000, "AUD", 5, "Can do")
             Await buyer.Marketplace.Messages.SendAsync(quote.PublicId, "When?")
             Assert.False((Await maker.Marketplace.Messages.ListForResponseAsync(quote.PublicId)).Single().IsMine)
+            Dim rival = Await SignedUpAsync("Rival")
+            Await rival.Marketplace.Ndas.SignAsync(request.PublicId, "Rival Ltd")
+            Await rival.Marketplace.Responses.SubmitAsync(request.PublicId, 60000, Nothing, 7, "Also")
             Await buyer.Marketplace.Responses.AcceptAsync(quote.PublicId)
+            ' Accepting awards the request and declines the other bids.
             Assert.Equal("accepted", (Await maker.Marketplace.Responses.ListMineAsync()).Single().Status)
+            Assert.Equal("declined", (Await rival.Marketplace.Responses.ListMineAsync()).Single().Status)
+            Assert.Equal("awarded", (Await buyer.Marketplace.Requests.GetAsync(request.PublicId)).Status)
         End Using
     End Function
 

@@ -77,7 +77,16 @@ Public Class ProfileTabTests
                 Using Subscribed()
                     Using form = Profile()
                         Open(form, form.tabJobs)
+                        form.chkJobsShowCompleted.Checked = True
                         CreateAndRename(form.lstJobs, form.cmdAddJob, form.cmdJobSave, form.txtJobName, form.lblJobEditStatus, "Gate")
+                        ' A new job is open: Complete is offered; completed, only Reopen; reopened, Complete again.
+                        Dim shows = Function(status As String) form.lstJobs.Items.Cast(Of ListViewItem)().Any(Function(i) i.Text = "Gate 2" AndAlso i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Any(Function(s) s.Text = status))
+                        SelectRow(form.lstJobs, "Gate 2")
+                        Assert.True(form.cmdJobComplete.Visible AndAlso shows("Active"))
+                        Click(form.cmdJobComplete)
+                        Assert.True(Until(Function() shows("Completed") AndAlso form.cmdJobReopen.Visible AndAlso Not form.cmdJobComplete.Visible), form.lblStatus.Text)
+                        Click(form.cmdJobReopen)
+                        Assert.True(Until(Function() shows("Active") AndAlso form.cmdJobComplete.Visible), form.lblStatus.Text)
                     End Using
                 End Using
             End Sub)
@@ -172,7 +181,7 @@ Public Class ProfileTabTests
     ''' Posts a request from the Get Quotes tab through the posting dialog and its terms, with the
     ''' NDA document that its file picker would have chosen.
     ''' </summary>
-    Friend Shared Sub PostRequest(form As DradaNor.frmSelrodexProfile, title As String, Optional nda As String = Nothing)
+    Friend Shared Sub PostRequest(form As DradaNor.frmSelrodexProfile, title As String, Optional nda As String = Nothing, Optional currency As String = "AUD")
         Open(form, form.tabGetQuotes)
         AnswerNext(DialogResult.None,
             Sub(dlg)
@@ -181,6 +190,7 @@ Public Class ProfileTabTests
                 post.txtDesc.Text = "Solid oak, 1800 x 900."
                 post.txtRegion.Text = "Brisbane" : post.txtState.Text = "QLD" : post.txtPostcode.Text = "4000"
                 post.cmbAddressType.SelectedIndex = 0 : post.cmbForklift.SelectedIndex = 1
+                post.txtCurrency.Text = currency
                 If nda IsNot Nothing Then
                     post.chkNdaRequired.Checked = True
                     GetType(DradaNor.frmPostQuoteRequest).GetField("_ndaFile", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(post, nda)
@@ -221,7 +231,7 @@ Public Class ProfileTabTests
             Sub()
                 Using Subscribed()
                     Using buyer = Profile("Buyer", verified:=True)
-                        PostRequest(buyer, "Walnut desk")
+                        PostRequest(buyer, "Walnut desk", currency:="NZD")
                     End Using
                     Using maker = Profile("Maker", verified:=True)
                         OpenFromBrowse(maker, "Walnut desk",
@@ -233,6 +243,8 @@ Public Class ProfileTabTests
                             End Sub)
                         Open(maker, maker.tabMyBids)
                         Assert.True(Until(Function() maker.lstMyBids.Items.Count = 1), maker.lblStatus.Text)
+                        ' The bid is sent without a currency and takes the request's.
+                        Assert.Equal("450.00 NZD", maker.lstMyBids.Items(0).SubItems(1).Text)
                     End Using
                 End Using
             End Sub)

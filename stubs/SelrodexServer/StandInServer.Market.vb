@@ -91,6 +91,7 @@ Partial Public Class StandInServer
                 Dim resp = CType(r.Body.DeepClone(), JObject)
                 resp("request_public_id") = request("public_id")
                 resp("request_title") = request("title")
+                If IsNull(resp("currency")) Then resp("currency") = request("currency")
                 resp("status") = "submitted"
                 resp("responder_display_name") = r.Account("display_name")
                 resp("responder_org_name") = OrgName(Org(r))
@@ -129,6 +130,13 @@ Partial Public Class StandInServer
                 If Not requester Then Throw New ApiError(403, "forbidden", "Only the requester accepts a quote.")
                 If resp.Value(Of String)("status") <> "submitted" Then Throw New ApiError(409, "quote_not_open", "This quote can no longer be accepted.")
                 resp("status") = "accepted"
+                ' Accepting awards the request and declines the other open bids on it.
+                request("status") = "awarded"
+                request("updated_at") = DateTime.UtcNow
+                For Each other In Coll("quote-responses").OfType(Of JObject)().Where(Function(x) x.Value(Of String)("request_public_id") = request.Value(Of String)("public_id") AndAlso x.Value(Of String)("status") = "submitted")
+                    other("status") = "declined"
+                    other("updated_at") = DateTime.UtcNow
+                Next
             Case "GET messages"
                 Dim mine_ = r.Account.Value(Of Long)("_num")
                 Dim rows = Coll("quote-messages").OfType(Of JObject)().Where(Function(m) m.Value(Of String)("response_public_id") = r.Seg(1)).ToList()

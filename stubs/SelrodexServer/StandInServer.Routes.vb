@@ -10,7 +10,7 @@ Partial Public Class StandInServer
         {"inventory/items", "name"}, {"inventory/suppliers", "name"}, {"quote-requests", "title"}}
 
     Private Shared ReadOnly Defaults As New Dictionary(Of String, JObject) From {
-        {"jobs", New JObject From {{"status", "open"}, {"currency", "AUD"}}},
+        {"jobs", New JObject From {{"status", "active"}, {"currency", "AUD"}}},
         {"equipment", New JObject From {{"status", "active"}, {"category", "other"}, {"currency", "AUD"}, {"hours_run_total", 0}}},
         {"inventory/items", New JObject From {{"qty_on_hand", 0}, {"unit", "each"}, {"currency", "AUD"}, {"is_offcut", False}}},
         {"products", New JObject From {{"currency", "AUD"}}},
@@ -18,7 +18,10 @@ Partial Public Class StandInServer
 
     ''' <summary>Action → the status it sets.</summary>
     Private Shared ReadOnly Verbs As New Dictionary(Of String, String) From {
-        {"complete", "completed"}, {"cancel", "cancelled"}, {"reopen", "open"}, {"close", "closed"}}
+        {"complete", "completed"}, {"cancel", "cancelled"}, {"reopen", "active"}, {"close", "closed"}}
+
+    ''' <summary>The statuses of a job that is still open.</summary>
+    Private Shared ReadOnly OpenJobStatuses As String() = {"draft", "active", "on_hold"}
 
     ''' <summary>Query name → record field, where they differ.</summary>
     Private Shared ReadOnly Filters As New Dictionary(Of String, String) From {
@@ -63,7 +66,7 @@ Partial Public Class StandInServer
         End Select
         If r.Is("GET", "jobs", "notifications", "upcoming") Then
             Dim until = DateTime.UtcNow.AddDays(CInt(If(r.Q("days"), "14")))
-            Return Views(Mine(r, "jobs").Where(Function(j) j.Value(Of String)("status") = "open" AndAlso Not IsNull(j("due_at")) AndAlso j.Value(Of Date)("due_at") <= until) _
+            Return Views(Mine(r, "jobs").Where(Function(j) OpenJobStatuses.Contains(j.Value(Of String)("status")) AndAlso Not IsNull(j("due_at")) AndAlso j.Value(Of Date)("due_at") <= until) _
                                         .OrderBy(Function(j) j.Value(Of Date)("due_at")))
         End If
         If head = "jobs" AndAlso r.Seg.Length >= 3 AndAlso r.Seg(2) = "time-entries" Then Return Time(r)
@@ -124,7 +127,7 @@ Partial Public Class StandInServer
                 Case "clone"
                     Dim copy = CType(rec.DeepClone(), JObject)
                     copy("name") = rec.Value(Of String)("name") & " (copy)"
-                    copy("status") = "open"
+                    copy("status") = "active"
                     copy("completed_at") = Nothing
                     copy.Remove("created_at")
                     Return View(Add(r, key, copy, "job_"))
@@ -155,7 +158,7 @@ Partial Public Class StandInServer
             Dim field = Filters(k), want = r.Q(k)
             rows = rows.Where(Function(o) String.Equals(o.Value(Of String)(field), want, StringComparison.OrdinalIgnoreCase))
         Next
-        If r.Q("tag") IsNot Nothing Then rows = rows.Where(Function(o) If(TryCast(o("capability_tags"), JArray), New JArray()).Any(Function(t) t.ToString() = r.Q("tag")))
+        If r.Q("tag") IsNot Nothing Then rows = rows.Where(Function(o) If(TryCast(o("capability_tags"), JArray), New JArray()).Any(Function(t) String.Equals(t.ToString(), r.Q("tag"), StringComparison.OrdinalIgnoreCase)))
         If r.Q("q") IsNot Nothing Then
             Dim q = r.Q("q")
             rows = rows.Where(Function(o) {"name", "sku", "display_name", "title"}.Any(Function(f) If(o.Value(Of String)(f), "").IndexOf(q, StringComparison.OrdinalIgnoreCase) >= 0))
