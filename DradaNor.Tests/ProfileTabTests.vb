@@ -202,12 +202,59 @@ Public Class ProfileTabTests
         Assert.True(Until(Function() Names(form.lstRequests).Contains(title)), form.lblStatus.Text)
     End Sub
 
+    ''' <summary>
+    ''' Posts a request that requires an NDA, then edits it from its window, which the host opens
+    ''' for one's own request (the tab's rows open the web portal): the edit needs no NDA file.
+    ''' </summary>
     <Fact>
-    Public Sub GetQuotesTabPostsARequest()
+    Public Sub GetQuotesTabPostsARequestThatItsWindowEdits()
         OnUiThread(
             Sub()
+                Dim nda = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".pdf")
+                IO.File.WriteAllText(nda, "Mutual NDA")
                 Using form = Profile(verified:=True)
-                    PostRequest(form, "Oak table")
+                    PostRequest(form, "Oak table", nda)
+                    Dim client = CType(GetType(DradaNor.frmSelrodexProfile).GetField("_client", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(form), SelrodexBusinessClient)
+                    Dim id = CStr(form.lstRequests.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Oak table").Tag)
+                    Using detail As New DradaNor.frmQuoteRequestDetail(client, id)
+                        AnswerNext(DialogResult.None,
+                            Sub(dlg)
+                                Until(Function() detail.cmdEditRequest.Visible)
+                                AnswerNext(DialogResult.None,
+                                    Sub(edit)
+                                        Dim post = DirectCast(edit, DradaNor.frmPostQuoteRequest)
+                                        post.txtTitle.Text = "Oak table, oiled"
+                                        Click(post.cmdPost)
+                                        Until(Function() Not post.Visible)
+                                        If post.Visible Then post.Close()
+                                    End Sub)
+                                Click(detail.cmdEditRequest)
+                                Until(Function() detail.lblTitle.Text = "Oak table, oiled")
+                                detail.Close()
+                            End Sub)
+                        detail.ShowDialog()
+                        Assert.Equal("Oak table, oiled", detail.lblTitle.Text)
+                    End Using
+                End Using
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AccountTabOpensAnUpcomingJobSelectedOnTheJobsTab()
+        OnUiThread(
+            Sub()
+                Using Subscribed()
+                    Started().Form.Dispose()
+                    Dim client = DradaNor.SelrodexBusinessIntegrationBridge.GetClient()
+                    Task.Run(Function() client.Jobs.CreateAsync("Gate", dueAt:=DateTime.UtcNow.AddDays(2))).GetAwaiter().GetResult()
+                    Using form = DradaNor.My.Application.CreateProfileWindow()
+                        form.Show()
+                        Assert.True(Until(Function() form.lstJobNotifications.Items.Count = 1))
+                        form.lstJobNotifications.Items(0).Selected = True
+                        GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form.lnkGotoJobs, {New LinkLabelLinkClickedEventArgs(form.lnkGotoJobs.Links(0))})
+                        Assert.True(Until(Function() form.lstJobs.SelectedItems.Count = 1 AndAlso form.lstJobs.SelectedItems(0).Text = "Gate"), form.lblStatus.Text)
+                        Assert.Same(form.tabJobs, form.tabs.SelectedTab)
+                    End Using
                 End Using
             End Sub)
     End Sub

@@ -501,7 +501,7 @@ Public Class frmPostQuoteRequest
             ShowStatus("Budget max must be >= min.", True) : Return
         End If
 
-        If chkNdaRequired.Checked AndAlso String.IsNullOrEmpty(_ndaFile) Then
+        If String.IsNullOrEmpty(EditingPublicId) AndAlso chkNdaRequired.Checked AndAlso String.IsNullOrEmpty(_ndaFile) Then
             ShowStatus("Choose an NDA document or untick the NDA requirement.", True) : Return
         End If
 

@@ -112,7 +112,7 @@ Partial Public Class frmSelrodexProfile
 		grpJobNotifications.Visible = True
 	End Sub
 
-	Private Sub lnkGotoJobs_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkGotoJobs.LinkClicked
+	Private Async Sub lnkGotoJobs_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkGotoJobs.LinkClicked
 		Dim jobPublicId As String = Nothing
 		If lstJobNotifications.SelectedItems.Count > 0 Then
 			Dim job As JobDto = TryCast(lstJobNotifications.SelectedItems(0).Tag, JobDto)
@@ -122,9 +122,10 @@ Partial Public Class frmSelrodexProfile
 		End If
 		tabs.SelectedTab = tabJobs
 		If Not String.IsNullOrEmpty(jobPublicId) Then
-			' The selection is posted to the message queue so that it runs after the tab change
-			' has been handled, not inside this click.
-			Me.BeginInvoke(New Action(Sub() SelectJobByPublicId(jobPublicId)))
+			' The selection waits for the load that the tab change started, which rebuilds the
+			' list and would drop a selection made before it.
+			Await _tabLoad
+			SelectJobByPublicId(jobPublicId)
 		End If
 	End Sub
 

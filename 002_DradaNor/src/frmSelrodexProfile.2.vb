@@ -170,9 +170,10 @@ Partial Public Class frmSelrodexProfile
         Next
     End Sub
 
-    ' Lazy-loads the selected tab's data.
+    ' Lazy-loads the selected tab's data. The load is kept in _tabLoad for a caller to wait on.
+    Private _tabLoad As Task = Task.CompletedTask
     Private Sub OnTabChanged(sender As Object, e As System.EventArgs)
-        LoadCurrentTabAsync()
+        _tabLoad = LoadCurrentTabAsync()
     End Sub
 
     ' Selects the tab matching `kind` (client / supplier / stock / equipment / product)
