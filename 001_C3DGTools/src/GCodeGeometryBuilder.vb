@@ -244,7 +244,7 @@ Public Class GCodeGeometryBuilder
             ' Only inspect comment lines: (...), ; comment, % marker
             If hTrim.StartsWith("(") OrElse hTrim.StartsWith(";") OrElse hTrim.StartsWith("%") Then
                 Dim hUpper As String = hTrim.ToUpperInvariant()
-                If hUpper.Contains("PEN") OrElse hUpper.Contains("KNIFE") OrElse hUpper.Contains("DRAG KNIFE") Then
+                If System.Text.RegularExpressions.Regex.IsMatch(hUpper, "(?<![A-Z])PEN(?![A-Z])") OrElse hUpper.Contains("KNIFE") OrElse hUpper.Contains("DRAG KNIFE") Then
                     _HeaderJobType = JobType.PenKnife : Exit For
                 ElseIf hUpper.Contains("PLASMA") OrElse hUpper.Contains("THC") Then
                     _HeaderJobType = JobType.Plasma : Exit For
@@ -288,7 +288,7 @@ Public Class GCodeGeometryBuilder
         _LineCount = gcodeLines.Count
 
         For lineIdx As Integer = 0 To gcodeLines.Count - 1
-            Dim rawLine As String = gcodeLines(lineIdx).Trim().ToUpper()
+            Dim rawLine As String = gcodeLines(lineIdx).Trim().ToUpperInvariant()
             If String.IsNullOrWhiteSpace(rawLine) Then Continue For
 
             ' Comment lines (parentheses, semicolons, % markers) start a new
@@ -452,7 +452,11 @@ Public Class GCodeGeometryBuilder
                     Case "G2", "G3" ' Arc move
                         ' Arcs are built even when the end equals the start, since that is how a
                         ' full circle is written.
+                        Dim arcFirstIdx As Integer = _CutSegments.Count
                         BuildArcSegments(currentX, currentY, currentZ, newX, newY, newZ, iOffset, jOffset, rVal, haveI, haveJ, haveR, currentMotionMode = "G2", lineIdx, currentTool, currentS, currentF, opIndex)
+                        For k As Integer = arcFirstIdx To _CutSegments.Count - 1
+                            UpdateBounds(_CutSegments(k).P2.X, _CutSegments(k).P2.Y, _CutSegments(k).P2.Z, boundsMinXAcc, boundsMinYAcc, boundsMinZAcc, boundsMaxXAcc, boundsMaxYAcc, boundsMaxZAcc)
+                        Next
                 End Select
 
                 ' Update bounds
@@ -886,8 +890,8 @@ Public Class GCodeGeometryBuilder
             End If
             sb.Append(c)
         Next
-        ' Only spaces separate words here.
-        Return sb.ToString().Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
+        ' Spaces and tabs separate words here.
+        Return sb.ToString().Split({" "c, ControlChars.Tab}, StringSplitOptions.RemoveEmptyEntries)
     End Function
 
     ''' <summary>
