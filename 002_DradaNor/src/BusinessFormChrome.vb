@@ -32,7 +32,9 @@ Public Module BusinessFormChrome
         Dim resName As String = "DradaNor.Resources.header_pattern.png"
         Using s As Stream = asm.GetManifestResourceStream(resName)
             If s IsNot Nothing Then
-                _headerPattern = Image.FromStream(s)
+                Using img As Image = Image.FromStream(s)
+                    _headerPattern = New Bitmap(img)
+                End Using
             End If
         End Using
         Return _headerPattern
