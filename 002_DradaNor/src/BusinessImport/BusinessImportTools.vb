@@ -904,7 +904,7 @@ Namespace BusinessImport
                 New JProperty("updated", batch.UpdatedCount),
                 New JProperty("unchanged", unchanged + If(batch.Rows IsNot Nothing, batch.Rows.AsEnumerable().Count(Function(r) r.Action = "same"), 0)),
                 New JProperty("left_out", leftOut),
-                New JProperty("kinds", JObject.FromObject(batch.Kinds)))
+                New JProperty("kinds", JObject.FromObject(If(batch.Kinds, New Dictionary(Of String, Integer)()))))
             ' Server row indexes are zero-based, so Index 0 is labelled "Row 1". Local warnings
             ' come first and the combined list is capped at 20.
             Dim serverWarnings = If(batch.Rows, New List(Of ImportRowResultDto)()).Where(Function(r) r.Warnings IsNot Nothing).SelectMany(Function(r) r.Warnings.Select(Function(w) "Row " & (r.Index + 1) & ": " & w)).ToList()
