@@ -843,7 +843,7 @@ Namespace BusinessImport
                         row.Status = StagedStatus.Check : row.Include = True
                         row.Notes.Insert(0, "matches '" & hit.Name & "' but the " & conflicting & " differs")
 
-                    ElseIf off Is Nothing OrElse ImportFields.NameKey(hit.Name) = me_.NameKey Then
+                    ElseIf off Is Nothing OrElse ImportFields.NameKey(hit.Name) = ImportFields.NameKey(TryCast(row.Values.GetValueOrDefault(kind.NameField), String)) Then
                         row.Status = StagedStatus.Update : row.Include = True
                         row.Notes.Insert(0, "already on your account as '" & hit.Name & "'")
                     Else
@@ -1158,10 +1158,11 @@ Namespace BusinessImport
                 parts.Add(Label(kind, kvp.Key) & " " & Show(kvp.Key, kvp.Value))
                 If parts.Count >= 4 Then Exit For
             Next
+            Dim shown As Integer = parts.Count
             If row.SupplierRef IsNot Nothing OrElse row.SupplierPublicId IsNot Nothing Then parts.Add("supplier linked")
             If row.MaterialSlug IsNot Nothing Then parts.Add("material " & row.MaterialSlug)
             ' A row with a name and six other values shows four of them and ends " +2 more".
-            Dim extra As Integer = row.Values.Count - 1 - parts.Count
+            Dim extra As Integer = row.Values.Count - 1 - shown - If(row.Values.ContainsKey("notes"), 1, 0)
             Return String.Join(", ", parts) & If(extra > 0, " +" & extra & " more", "")
         End Function
 
