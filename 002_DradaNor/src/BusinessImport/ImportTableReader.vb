@@ -191,6 +191,7 @@ Namespace BusinessImport
             Using es = entry.Open()
                 Using xr = XmlReader.Create(es, settings)
                     Dim curRow As Integer = -1
+                    Dim nextCol As Integer = 0
                     While xr.Read()
                         If xr.NodeType <> XmlNodeType.Element Then Continue While
                         If xr.LocalName = "row" Then
@@ -199,6 +200,7 @@ Namespace BusinessImport
                             ' unparsable r means previous row + 1, so a first row without r
                             ' becomes 0.
                             curRow = If(Integer.TryParse(xr.GetAttribute("r"), rv), rv - 1, curRow + 1)
+                            nextCol = 0
                             ' The cap is on the row index taken from r, not on how many rows were
                             ' seen: a sheet whose first row is numbered 25000 yields nothing.
                             If curRow >= MaxRows Then Exit While
@@ -215,12 +217,11 @@ Namespace BusinessImport
                             ' A cell met before any row element lands in row 0.
                             If curRow < 0 Then curRow = 0
                             If cidx < 0 Then
-                                Dim ex As Dictionary(Of Integer, String) = Nothing
-                                ' A cell with a bad ref is placed at the count of values already
-                                ' stored for its row. With values at columns 0 and 5, that index
-                                ' is 2.
-                                cidx = If(cells.TryGetValue(curRow, ex), ex.Count, 0)
+                                ' A cell with a bad ref is placed in the column after the
+                                ' previous cell of its row, empty cells included.
+                                cidx = nextCol
                             End If
+                            nextCol = cidx + 1
                             ' Empty values are not stored. Positions still come from refs, so a
                             ' gap stays a gap.
                             If Not val Is Nothing AndAlso val.Length > 0 Then
@@ -448,21 +449,27 @@ Namespace BusinessImport
             ' A fresh GUID per call, so concurrent imports never share a temp file.
             Dim tmp As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "selrodex-import-" & Guid.NewGuid().ToString("N") & ".xlsx")
             Dim xl As Object = Nothing
+            Dim books As Object = Nothing, wb As Object = Nothing
             Try
                 xl = Activator.CreateInstance(xType)
                 ' Turns off Excel's dialogs so the hidden instance is not left waiting on a prompt
                 ' during SaveAs.
                 CallByName(xl, "DisplayAlerts", CallType.Let, False)
                 ' ReadOnly so it never puts a lock/"don't save" prompt on the user's open doc. xlOpenXMLWorkbook = 51.
-                Dim wb = CallByName(CallByName(xl, "Workbooks", CallType.Get), "Open", CallType.Method, path, 0, True)
+                books = CallByName(xl, "Workbooks", CallType.Get)
+                wb = CallByName(books, "Open", CallType.Method, path, 0, True)
                 CallByName(wb, "SaveAs", CallType.Method, tmp, 51)
-                ' Closes without saving; only the copy at tmp was written.
-                CallByName(wb, "Close", CallType.Method, False)
             Catch ex As Exception
                 ' Any COM failure becomes an InvalidDataException naming the file, the same type
                 ' the other unreadable-file cases throw.
                 Throw New InvalidDataException("Excel could not convert " & System.IO.Path.GetFileName(path) & ": " & ex.Message)
             Finally
+                If Not wb Is Nothing Then
+                    ' Closes without saving; only the copy at tmp was written.
+                    Try : CallByName(wb, "Close", CallType.Method, False) : Catch : End Try
+                    System.Runtime.InteropServices.Marshal.FinalReleaseComObject(wb)
+                End If
+                If Not books Is Nothing Then System.Runtime.InteropServices.Marshal.FinalReleaseComObject(books)
                 If Not xl Is Nothing Then
                     ' Quit is best effort. Releasing the COM object lets the Excel process end
                     ' even if Quit failed.
@@ -610,7 +617,7 @@ Namespace BusinessImport
             Dim text = ReadAllTextSmart(path)
             ' Line folding is undone: a line break followed by one space or tab is removed along
             ' with that character, so "NOTE:ab" plus a next line " cd" becomes "NOTE:abcd".
-            Dim raw = text.Replace(vbCrLf, vbLf).Replace(vbLf & " ", "").Replace(vbLf & vbTab, "")
+            Dim raw = JoinSoftLineBreaks(text.Replace(vbCrLf, vbLf)).Replace(vbLf & " ", "").Replace(vbLf & vbTab, "")
             Dim sheet As New ImportSheet With {.Name = System.IO.Path.GetFileNameWithoutExtension(path)}
             ' The header row is written first, so GuessHeaderRow normally picks row 0 for this
             ' sheet.
@@ -686,6 +693,27 @@ Namespace BusinessImport
             If String.IsNullOrWhiteSpace(value) Then Return
             If Not card.ContainsKey(key) Then card(key) = value.Trim()
         End Sub
+
+        ''' <summary>Joins quoted-printable lines that end in a soft line break ("=") with the line after.</summary>
+        Private Function JoinSoftLineBreaks(ByVal s As String) As String
+            Dim lines = s.Split(ControlChars.Lf)
+            Dim sb As New StringBuilder
+            Dim inQp As Boolean = False
+            For i = 0 To lines.Length - 1
+                Dim ln = lines(i)
+                If Not inQp Then
+                    Dim c = ln.IndexOf(":"c)
+                    inQp = c > 0 AndAlso ln.Substring(0, c).ToUpperInvariant().Contains("QUOTED-PRINTABLE")
+                End If
+                If inQp AndAlso ln.EndsWith("=") AndAlso i < lines.Length - 1 Then
+                    sb.Append(ln, 0, ln.Length - 1)
+                Else
+                    sb.Append(ln) : If i < lines.Length - 1 Then sb.Append(ControlChars.Lf)
+                    inQp = False
+                End If
+            Next
+            Return sb.ToString()
+        End Function
 
         ''' <summary>Decodes quoted-printable UTF-8 for =XX escapes, so a non-ASCII name/company reads correct, not =C3=BC garbage.</summary>
         Private Function DecodeQuotedPrintable(ByVal s As String) As String
