@@ -283,6 +283,7 @@ Public Class frmAiRelief
     End Sub
 
     Private Sub picSource_Click(sender As Object, e As EventArgs) Handles picSource.Click
+        If _busy Then Return
         ' An empty source box acts like the Choose button; a loaded one is re-selected as the
         ' source by dropping the generated selection.
         If _sourceFile = "" Then
