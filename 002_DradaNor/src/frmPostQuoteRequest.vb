@@ -179,8 +179,9 @@ Public Class frmPostQuoteRequest
                 ShowStatus("Could not find the saved project file. Not included.", True)
                 Return
             End If
+            Dim countBefore = _queuedFiles.Count
             AddFileToQueue(path)
-            _includedProjectPath = path
+            If _queuedFiles.Count > countBefore Then _includedProjectPath = path
             ' Refreshes the label so it no longer says "will save first".
             RefreshCurrentProjectCheckbox()
         Else
@@ -312,6 +313,7 @@ Public Class frmPostQuoteRequest
         cmdClose.Enabled = Not busy
         cmdAddFile.Enabled = Not busy
         cmdRemoveFile.Enabled = Not busy
+        chkIncludeCurrentProject.Enabled = Not busy
     End Sub
 
     ''' <summary>Modal "terms must be agreed before posting" dialog:
@@ -561,17 +563,20 @@ Public Class frmPostQuoteRequest
         Dim termsVersion As String = Nothing
         ' Terms are fetched and accepted only for new posts. Edits send no terms version.
         If String.IsNullOrEmpty(EditingPublicId) Then
+            SetBusy(True)
             Try
                 ' Failing to load the terms, or declining them, stops before anything is sent to
                 ' the server.
                 Dim terms = Await _client.Marketplace.Terms.GetCurrentAsync()
                 If Not ShowTermsAgreement(terms) Then
                     ShowStatus("You must accept the marketplace terms to post.", True)
+                    SetBusy(False)
                     Return
                 End If
                 termsVersion = terms.Version
             Catch ex As Exception
                 ShowStatus("Could not load the marketplace terms: " & ex.Message, True)
+                SetBusy(False)
                 Return
             End Try
         End If
@@ -587,7 +592,7 @@ Public Class frmPostQuoteRequest
                     EditingPublicId,
                     title,
                     description,
-                    If(txtCurrency.Text.Trim().ToUpperInvariant(), "AUD"),
+                    If(txtCurrency.Text.Trim().Length = 0, "AUD", txtCurrency.Text.Trim().ToUpperInvariant()),
                     budgetMinCents,
                     budgetMaxCents,
                     deadlineUtc,
@@ -607,7 +612,7 @@ Public Class frmPostQuoteRequest
                 createdRequest = Await _client.Marketplace.Requests.CreateAsync(
                     title,
                     description,
-                    If(txtCurrency.Text.Trim().ToUpperInvariant(), "AUD"),
+                    If(txtCurrency.Text.Trim().Length = 0, "AUD", txtCurrency.Text.Trim().ToUpperInvariant()),
                     budgetMinCents,
                     budgetMaxCents,
                     deadlineUtc,
