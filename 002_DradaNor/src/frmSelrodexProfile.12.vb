@@ -30,8 +30,11 @@ Partial Public Class frmSelrodexProfile
         Try
             ' A failed request is handled like having no files: the list ends up empty and the
             ' folder button disabled.
-            _jobFiles = Await _client.Jobs.ListMarketplaceFilesAsync(j.PublicId, Threading.CancellationToken.None)
+            Dim files = Await _client.Jobs.ListMarketplaceFilesAsync(j.PublicId, Threading.CancellationToken.None)
+            If Not IsCurrentJob(j) Then Return
+            _jobFiles = files
         Catch
+            If Not IsCurrentJob(j) Then Return
             _jobFiles = Nothing
         End Try
         lstJobFiles.BeginUpdate()
@@ -51,6 +54,10 @@ Partial Public Class frmSelrodexProfile
         cmdJobFileOpenFolder.Enabled = (_jobFiles IsNot Nothing AndAlso _jobFiles.Count > 0)
     End Function
     #End If
+
+    Private Function IsCurrentJob(j As JobDto) As Boolean
+        Return lstJobs.SelectedItems.Count > 0 AndAlso lstJobs.SelectedItems(0).Tag Is j
+    End Function
 
     Private Async Function EnsureJobFileCachedAsync(f As QuoteFileDto) As Task(Of String)
         Dim dir = JobCacheDir()
