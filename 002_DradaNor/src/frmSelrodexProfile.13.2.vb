@@ -194,6 +194,7 @@ Partial Public Class frmSelrodexProfile
             Await ReloadClientsAsync()
             SelectClientByPublicId(saved.PublicId)
         Catch ex As SelrodexApiException When ex.StatusCode = 402
+            lblClientEditStatus.Text = String.Empty
             HandleTierGate(lstClients, ex, "Clients are part of the Business plan.")
         Catch ex As Exception
             lblClientEditStatus.ForeColor = Color.Firebrick
@@ -233,6 +234,7 @@ Partial Public Class frmSelrodexProfile
             lblClientEditStatus.ForeColor = Color.SeaGreen
             lblClientEditStatus.Text = "Archived."
         Catch ex As SelrodexApiException When ex.StatusCode = 402
+            lblClientEditStatus.Text = String.Empty
             HandleTierGate(lstClients, ex, "Clients are part of the Business plan.")
         Catch ex As Exception
             lblClientEditStatus.ForeColor = Color.Firebrick
