@@ -61,12 +61,11 @@ Partial Public Class frmSelrodexProfile
         Try
             ' Reference data (rarely changes within a session) - load once and keep.
             If _stockMaterialTypes Is Nothing Then
-                ' A failed lookup caches an empty list, so the combo is still filled and the call
-                ' is not retried while the cache stays set.
+                ' A failed lookup leaves the cache Nothing, so the combo holds only "(none)" and
+                ' the next refresh tries the call again.
                 Try
                     _stockMaterialTypes = Await _client.Inventory.ListMaterialTypesAsync()
                 Catch
-                    _stockMaterialTypes = New List(Of MaterialTypeDto)()
                 End Try
                 PopulateMaterialTypesCombo()
             End If
@@ -74,7 +73,6 @@ Partial Public Class frmSelrodexProfile
                 Try
                     _stockSuppliersCache = Await _client.Inventory.ListSuppliersAsync(False)
                 Catch
-                    _stockSuppliersCache = New List(Of SupplierDto)()
                 End Try
                 PopulateStockSuppliersCombo()
             End If
