@@ -301,6 +301,14 @@ Partial Public Class frmSelrodexProfile
     End Function
 
     ''' <summary>
+    ''' The culture to read a typed amount in. A dot before the last one or two digits is a decimal
+    ''' point even where the current culture groups thousands with dots: "12.50", but not "1.250".
+    ''' </summary>
+    Friend Shared Function AmountCulture(text As String) As CultureInfo
+        Return If(System.Text.RegularExpressions.Regex.IsMatch(text, "\.\d{1,2}$"), CultureInfo.InvariantCulture, CultureInfo.CurrentCulture)
+    End Function
+
+    ''' <summary>
     ''' User-typed text -> integer cents. Strips dollar signs and spaces before parsing.
     ''' Blank input gives no value; returns False on unparseable or out-of-range input.
     ''' </summary>
@@ -313,10 +321,10 @@ Partial Public Class frmSelrodexProfile
         ' with Nothing means "no value", and False means the text was rejected.
         If trimmed.Length = 0 Then Return True
         Dim d As Decimal
-        ' The current culture is tried first, and the invariant culture only if that fails.
+        ' The amount's own culture is tried first, and the invariant culture only if that fails.
         ' NumberStyles.Number allows a sign, group separators and a decimal point, but not a
         ' currency symbol, which is why "$" is stripped above.
-        If Not Decimal.TryParse(trimmed, System.Globalization.NumberStyles.Number, CultureInfo.CurrentCulture, d) AndAlso
+        If Not Decimal.TryParse(trimmed, System.Globalization.NumberStyles.Number, AmountCulture(trimmed), d) AndAlso
            Not Decimal.TryParse(trimmed, System.Globalization.NumberStyles.Number, CultureInfo.InvariantCulture, d) Then
             Return False
         End If
