@@ -219,7 +219,7 @@ Partial Public Class frmSelrodexProfile
                 ' Screenshots pass through the same count, duplicate and size limits as picked
                 ' files.
                 AddFeedbackAttachment(shotPath)
-                SetFeedbackStatus(label & " screenshot attached.", False)
+                If _feedbackAttachments.Contains(shotPath) Then SetFeedbackStatus(label & " screenshot attached.", False)
             End Using
         Catch ex As Exception
             SetFeedbackStatus("Screenshot failed: " & ex.Message, True)
