@@ -752,7 +752,9 @@ Partial Public Class frmSelrodexProfile
                 ' The saved screenshot goes through the same attachment checks as any file picked
                 ' from disk.
                 AddFeedbackAttachment(dest)
-                SetFeedbackStatus($"{label} screenshot attached.", False)
+                If _feedbackAttachments.Contains(dest, StringComparer.OrdinalIgnoreCase) Then
+                    SetFeedbackStatus($"{label} screenshot attached.", False)
+                End If
             End Using
         Catch ex As Exception
             SetFeedbackStatus($"Screenshot failed: {ex.Message}", True)
