@@ -101,9 +101,13 @@ Partial Public Class frmSelrodexProfile
             Exit Function
         End If
         Try
-            _jobFiles = Await _client.Jobs.ListMarketplaceFilesAsync(j.PublicId, CancellationToken.None)
+            Dim files = Await _client.Jobs.ListMarketplaceFilesAsync(j.PublicId, CancellationToken.None)
+            If Not IsCurrentJob(j) Then Exit Function
+            _jobFiles = files
         Catch ex As Exception
+            If Not IsCurrentJob(j) Then Exit Function
             _jobFiles = Nothing
+            ShowStatus($"Loading files failed: {ex.Message}", True)
         End Try
 
         lstJobFiles.BeginUpdate()
@@ -132,7 +136,7 @@ Partial Public Class frmSelrodexProfile
     Private Async Function EnsureJobFileCachedAsync(f As QuoteFileDto) As Task(Of String)
         Dim dir As String = JobCacheDir()
         ' When there is no original name, the PublicId becomes the cached file name.
-        Dim safeName As String = MakeSafeFileName(If(f.OriginalFilename, f.PublicId))
+        Dim safeName As String = MakeSafeFileName(If(f.OriginalFilename Is Nothing, f.PublicId, f.PublicId & "_" & f.OriginalFilename))
         Dim cachePath As String = Path.Combine(dir, safeName)
 
         If File.Exists(cachePath) AndAlso New FileInfo(cachePath).Length = f.SizeBytes Then
