@@ -114,12 +114,12 @@ Public Class frmSettings
             Else
                 saved = Await _client.Taxes.UpdateAsync(_selectedTax.PublicId, name, rate, country, notes)
             End If
-            lblTaxEditStatus.ForeColor = Color.SeaGreen
-            lblTaxEditStatus.Text = "Saved."
             Await ReloadTaxesAsync()
             ' The reload replaces every item and TaxDto, so the row is found again by PublicId,
             ' not by reference.
             SelectTaxByPublicId(saved.PublicId)
+            lblTaxEditStatus.ForeColor = Color.SeaGreen
+            lblTaxEditStatus.Text = "Saved."
         Catch ex As SelrodexApiException When ex.StatusCode = 402
             MessageBox.Show(Me, "Taxes are part of the Business plan.",
                             "Business plan required", MessageBoxButtons.OK, MessageBoxIcon.Information)
