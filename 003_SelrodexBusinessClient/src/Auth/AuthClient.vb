@@ -52,11 +52,12 @@ Namespace Auth
                                             True, ct)
         End Function
 
-        Private Async Function ApplyAsync(resp As AuthResponseDto, ct As CancellationToken) As Task
+        Private Async Function ApplyAsync(resp As AuthResponseDto) As Task
             _state.AccessToken = resp.AccessToken
             _state.AccessExpiresAt = resp.AccessTokenExpiresAt
             _state.Account = resp.Account
-            Await _tokenStore.SaveAsync(resp.RefreshToken, ct)
+            ' Not cancellable: the server has already replaced the stored token.
+            Await _tokenStore.SaveAsync(resp.RefreshToken, CancellationToken.None)
         End Function
 
         ''' <summary>
@@ -94,7 +95,7 @@ Namespace Auth
                 Optional displayName As String = Nothing, Optional ct As CancellationToken = Nothing) As Task(Of AccountDto)
             Dim resp = Await _api.PostAsync(Of AuthResponseDto)(
                 "/auth/signup", New With {.email = email, .password = password, .display_name = displayName}, False, ct)
-            Await ApplyAsync(resp, ct)
+            Await ApplyAsync(resp)
             Return resp.Account
         End Function
 
@@ -102,7 +103,7 @@ Namespace Auth
                 Optional ct As CancellationToken = Nothing) As Task(Of AccountDto)
             Dim resp = Await _api.PostAsync(Of AuthResponseDto)(
                 "/auth/signin", New With {.email = email, .password = password}, False, ct)
-            Await ApplyAsync(resp, ct)
+            Await ApplyAsync(resp)
             Return resp.Account
         End Function
 
@@ -119,7 +120,7 @@ Namespace Auth
                     Throw New RefreshTokenInvalidException("No refresh token stored locally.")
                 Dim resp = Await _api.PostAsync(Of AuthResponseDto)(
                     "/auth/refresh", New With {.refresh_token = stored}, False, ct)
-                Await ApplyAsync(resp, ct)
+                Await ApplyAsync(resp)
             Finally
                 ' Released in Finally so a failed or cancelled refresh does not block later
                 ' refreshes.
