@@ -1,6 +1,6 @@
 ' Selecting a job binds it to the form and refills the file list from the job's marketplace files,
 ' each row tagged with its file record. Download, Open and double-click all take the selected row
-' through one cache routine, which names the file after its original filename or public id in the
+' through one cache routine, which names the file after its public id and original filename in the
 ' job cache folder. A cached copy whose length matches the reported size is reused; otherwise the
 ' file is downloaded over it.
 Imports Selrodex.Business.Client
@@ -61,7 +61,7 @@ Partial Public Class frmSelrodexProfile
 
     Private Async Function EnsureJobFileCachedAsync(f As QuoteFileDto) As Task(Of String)
         Dim dir = JobCacheDir()
-        Dim wantedName = If(f.OriginalFilename, f.PublicId)
+        Dim wantedName = If(f.OriginalFilename Is Nothing, f.PublicId, f.PublicId & "_" & f.OriginalFilename)
         Dim targetPath = System.IO.Path.Combine(dir, MakeSafeFileName(wantedName))
         Dim expectedBytes = f.SizeBytes
         ' Only the length is compared. For example, a cached 2048-byte file with SizeBytes 2048 is
