@@ -243,7 +243,7 @@ Public Class frmClientPicker
     End Function
 
     Private Async Sub lstJobs_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstJobs.SelectedIndexChanged
-        ' Same guard as the client list: job clicks during a pending load are ignored.
+        ' A job clicked while files are loading gets its own files when that load ends.
         If _loading Then Return
         Await ReloadFilesForSelectedJobAsync()
     End Sub
@@ -273,6 +273,7 @@ Public Class frmClientPicker
             _loading = False
             UpdateButtonsState()
         End Try
+        If SelectedJob() IsNot j Then Await ReloadFilesForSelectedJobAsync()
     End Function
 
     Private Sub lstFiles_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstFiles.SelectedIndexChanged
