@@ -35,8 +35,8 @@ Public Class frmQuickJob
     Dim rateText = txtRate.Text.Trim()
     If rateText.Length > 0 Then
       Dim rate As Decimal
-      ' Parsed with the current culture; zero is accepted, only negatives are rejected.
-      If Not Decimal.TryParse(rateText, rate) OrElse rate < 0D Then
+      ' Zero is accepted, only negatives are rejected.
+      If Not Decimal.TryParse(rateText, Globalization.NumberStyles.Number, frmSelrodexProfile.AmountCulture(rateText), rate) OrElse rate < 0D Then
         MessageBox.Show(Me, "Enter the hourly rate as a number, for example 95 or 95.00.", "Check the rate", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         txtRate.Focus()
         Return
