@@ -99,13 +99,12 @@ Partial Public Class frmSelrodexProfile
       If _client Is Nothing Then Return
       WithBusy(True, "Loading jobs...")
       Try
-         ' Nothing means the client list hasn't been loaded yet. A failed fetch caches an empty
-         ' list, so later reloads don't retry it.
+         ' Nothing means the client list hasn't been loaded yet. A failed fetch leaves it so,
+         ' and the next reload tries again.
          If _jobsClients Is Nothing Then
             Try
                _jobsClients = Await _client.Clients.ListAsync(False)
             Catch
-               _jobsClients = New List(Of ClientDto)()
             End Try
             PopulateClientsCombo()
          End If

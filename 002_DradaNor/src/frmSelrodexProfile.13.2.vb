@@ -26,9 +26,7 @@ Partial Public Class frmSelrodexProfile
                 Try
                     _clientTaxesCache = Await _client.Taxes.ListAsync(False, CancellationToken.None)
                 Catch
-                    ' The empty list is non-null, so a failed catalogue fetch is not retried on
-                    ' later reloads and the editor offers no taxes until the cache is cleared.
-                    _clientTaxesCache = New List(Of TaxDto)()
+                    ' The cache stays Nothing, so the next reload tries the fetch again.
                 End Try
             End If
 

@@ -25,9 +25,7 @@ Partial Public Class frmSelrodexProfile
                 Try
                     _productMaterialTypes = Await _client.Inventory.ListMaterialTypesAsync
                 Catch
-                    ' A failed fetch stores an empty list, so the field is no longer Nothing, the
-                    ' fetch is not retried on later reloads and the combo is filled with nothing.
-                    _productMaterialTypes = New List(Of MaterialTypeDto)()
+                    ' The field stays Nothing, so the next reload tries the fetch again.
                 End Try
                 PopulateProductMaterialCombo()
             End If
@@ -35,9 +33,7 @@ Partial Public Class frmSelrodexProfile
                 Try
                     _productStockItems = Await _client.Inventory.ListItemsAsync(Nothing, Nothing, Nothing, Nothing, True)
                 Catch
-                    ' Same rule as the material types: on failure an empty list is cached and the
-                    ' fetch is not retried.
-                    _productStockItems = New List(Of InventoryItemDto)()
+                    ' Same rule as the material types.
                 End Try
                 PopulateProductStockCombo()
             End If
