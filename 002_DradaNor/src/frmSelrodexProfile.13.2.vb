@@ -185,12 +185,12 @@ Partial Public Class frmSelrodexProfile
                                                          CancellationToken.None)
             End If
 
-            lblClientEditStatus.ForeColor = Color.SeaGreen
-            lblClientEditStatus.Text = "Saved."
             ' The list is rebuilt by the reload, so the saved row can only be selected afterwards;
             ' for a create, the id comes from the returned record.
             Await ReloadClientsAsync()
             SelectClientByPublicId(saved.PublicId)
+            lblClientEditStatus.ForeColor = Color.SeaGreen
+            lblClientEditStatus.Text = "Saved."
         Catch ex As SelrodexApiException When ex.StatusCode = 402
             lblClientEditStatus.Text = String.Empty
             HandleTierGate(lstClients, ex, "Clients are part of the Business plan.")

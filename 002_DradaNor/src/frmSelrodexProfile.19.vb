@@ -94,12 +94,12 @@ Partial Public Class frmSelrodexProfile
                     notes)
             End If
 
-            lblStockEditStatus.ForeColor = Color.SeaGreen
-            lblStockEditStatus.Text = "Saved."
             ' The reload is awaited before reselecting, so a newly created item is in the list
             ' when it is looked up by its returned public id.
             Await ReloadStockAsync()
             SelectStockByPublicId(saved.PublicId)
+            lblStockEditStatus.ForeColor = Color.SeaGreen
+            lblStockEditStatus.Text = "Saved."
         Catch ex As Selrodex.Business.Client.Exceptions.SelrodexApiException When ex.StatusCode = 402
             HandleTierGate(lstStock, ex, "Stock requires an active subscription.")
         Catch ex As Exception

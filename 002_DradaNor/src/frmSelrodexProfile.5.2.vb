@@ -211,12 +211,12 @@ Partial Public Class frmSelrodexProfile
                 hours, Nothing, notes, Nothing)
             End If
 
-            lblEquipmentEditStatus.ForeColor = Color.SeaGreen
-            lblEquipmentEditStatus.Text = "Saved."
             ' Reload first, because the list is rebuilt. Only then can the saved row be found and
             ' selected.
             Await ReloadEquipmentAsync()
             SelectEquipmentByPublicId(saved.PublicId)
+            lblEquipmentEditStatus.ForeColor = Color.SeaGreen
+            lblEquipmentEditStatus.Text = "Saved."
         Catch ex As SelrodexApiException When ex.StatusCode = 402
             HandleTierGate(lstEquipment, ex, "Equipment register requires Business Plus.")
         Catch ex As Exception

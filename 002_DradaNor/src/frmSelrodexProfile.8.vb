@@ -106,12 +106,12 @@ Partial Public Class frmSelrodexProfile
                     _selectedSupplier.AddressLine2,
                     _selectedSupplier.AccountNumber)
             End If
-            lblSupplierEditStatus.ForeColor = Color.SeaGreen
-            lblSupplierEditStatus.Text = "Saved."
             ' The list is reloaded before selecting so that a newly created supplier has a row to
             ' select.
             Await ReloadSuppliersAsync()
             SelectSupplierByPublicId(saved.PublicId)
+            lblSupplierEditStatus.ForeColor = Color.SeaGreen
+            lblSupplierEditStatus.Text = "Saved."
         Catch ex As SelrodexApiException When ex.StatusCode = 402
             HandleTierGate(lstSuppliers, ex, "Suppliers require an active subscription.")
         Catch ex As Exception

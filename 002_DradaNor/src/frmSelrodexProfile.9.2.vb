@@ -82,12 +82,12 @@ Partial Public Class frmSelrodexProfile
                                                         dueAt, reminderAt, remOffset, priority,
                                                         CancellationToken.None)
             End If
-            lblJobEditStatus.ForeColor = Color.SeaGreen
-            lblJobEditStatus.Text = "Saved."
             ' Reload before selecting, so a newly created job is already in the list when it is
             ' looked up by id.
             Await ReloadJobsAsync()
             SelectJobByPublicId(result.PublicId)
+            lblJobEditStatus.ForeColor = Color.SeaGreen
+            lblJobEditStatus.Text = "Saved."
         Catch apiEx As SelrodexApiException When apiEx.StatusCode = 402
             HandleTierGate(lstJobs, apiEx, "Job pipeline is part of the Business plan.")
         Catch ex As Exception
