@@ -31,6 +31,7 @@ Partial Public Class frmSelrodexProfile
             lblClientEditStatus.ForeColor = Color.SeaGreen
             lblClientEditStatus.Text = "Restored."
         Catch ex As SelrodexApiException When ex.StatusCode = 402
+            lblClientEditStatus.Text = String.Empty
             ' 402 means the plan does not cover clients, so the list gets the upgrade notice
             ' instead of an error text.
             HandleTierGate(lstClients, ex, "Clients are part of the Business plan.")

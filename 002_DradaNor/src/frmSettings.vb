@@ -121,6 +121,7 @@ Public Class frmSettings
             lblTaxEditStatus.ForeColor = Color.SeaGreen
             lblTaxEditStatus.Text = "Saved."
         Catch ex As SelrodexApiException When ex.StatusCode = 402
+            lblTaxEditStatus.Text = ""
             MessageBox.Show(Me, "Taxes are part of the Business plan.",
                             "Business plan required", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As Exception
@@ -150,6 +151,7 @@ Public Class frmSettings
             lblTaxEditStatus.ForeColor = Color.SeaGreen
             lblTaxEditStatus.Text = "Archived."
         Catch ex As SelrodexApiException When ex.StatusCode = 402
+            lblTaxEditStatus.Text = ""
             MessageBox.Show(Me, "Taxes are part of the Business plan.",
                             "Business plan required", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As Exception
@@ -177,6 +179,7 @@ Public Class frmSettings
             lblTaxEditStatus.ForeColor = Color.SeaGreen
             lblTaxEditStatus.Text = "Restored."
         Catch ex As SelrodexApiException When ex.StatusCode = 402
+            lblTaxEditStatus.Text = ""
             MessageBox.Show(Me, "Taxes are part of the Business plan.",
                             "Business plan required", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As Exception
