@@ -89,6 +89,38 @@ Public Class BusinessImportTests
                         Next
                     End Using
                     ImportsTwoAndRejectsTheNameless(file, "xlsx")
+
+                    ' Written without cell references, an empty cell still holds its column.
+                    Using zip = ZipFile.Open(file, ZipArchiveMode.Update)
+                        zip.GetEntry("xl/worksheets/sheet1.xml").Delete()
+                        Using writer As New StreamWriter(zip.CreateEntry("xl/worksheets/sheet1.xml").Open())
+                            writer.Write($"<worksheet xmlns=""{main}""><sheetData><row><c t=""s""><v>3</v></c><c/><c t=""s""><v>5</v></c></row></sheetData></worksheet>")
+                        End Using
+                    End Using
+                    Assert.Equal({"Acme", "", "0400 000 000"}, ImportTableReader.Read(file).Sheets(0).Rows(0))
+                End Using
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AVCardKeepsANoteThatRunsOverASoftLineBreak()
+        Dim file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".vcf")
+        IO.File.WriteAllLines(file, {"BEGIN:VCARD", "FN:Acme", "NOTE;ENCODING=QUOTED-PRINTABLE:Deliver to the =", "side gate", "END:VCARD"})
+        Assert.Equal("Deliver to the side gate", ImportTableReader.Read(file).Sheets(0).Rows(1).Last())
+    End Sub
+
+    <Fact>
+    Public Sub StockRowsUpdateBySkuAndSurviveAnUnreadableSize()
+        OnUiThread(
+            Sub()
+                Using Subscribed()
+                    Using form = Started().Form
+                        Dim client = DradaNor.SelrodexBusinessIntegrationBridge.GetClient()
+                        Task.Run(Function() client.Inventory.CreateItemAsync("Birch ply", sku:="BP18", thicknessMm:=18)).GetAwaiter().GetResult()
+                        Dim staged = Run("selrodex_business_stage_import", JObject.Parse(
+                            "{kind:'stock', rows:[{name:'Birch ply', sku:'BP18', thickness_mm:'18', location:'Rack 2'}, {name:'Oak', thickness_mm:'1 1/0'}]}"), form)
+                        Assert.Equal({1, 1}, {staged.Value(Of Integer)("update"), staged.Value(Of Integer)("new")})
+                    End Using
                 End Using
             End Sub)
     End Sub

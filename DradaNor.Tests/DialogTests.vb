@@ -64,6 +64,7 @@ Public Class DialogTests
             Sub()
                 Using Subscribed()
                     Dim taxes As New List(Of String)
+                    Dim said As String = Nothing
                     Using form = Profile()
                         AnswerNext(DialogResult.None,
                             Sub(dlg)
@@ -74,11 +75,13 @@ Public Class DialogTests
                                 Click(settings.cmdTaxSave)
                                 Until(Function() Names(settings.lstTaxes).Contains("GST"))
                                 taxes.AddRange(Names(settings.lstTaxes))
+                                said = settings.lblTaxEditStatus.Text
                                 Click(settings.cmdSettingsClose)
                             End Sub)
                         Click(form.cmdSettings)
                     End Using
                     Assert.Equal({"GST"}, taxes)
+                    Assert.Equal("Saved.", said)
                 End Using
             End Sub)
     End Sub

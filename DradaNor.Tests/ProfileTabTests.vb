@@ -16,6 +16,7 @@ Public Class ProfileTabTests
         Click(save)
         Assert.True(Until(Function() Names(list).Contains(first & " 2")), status.Text)
         Assert.DoesNotContain(first, Names(list))
+        Assert.Equal("Saved.", status.Text)
     End Sub
 
     <Fact>
@@ -39,6 +40,19 @@ Public Class ProfileTabTests
                     Using form = Profile()
                         Open(form, form.tabProducts)
                         CreateAndRename(form.lstProducts, form.cmdAddProduct, form.cmdProductSave, form.txtProductName, form.lblProductEditStatus, "Sign", Sub() form.txtProductPrice.Text = "12.50")
+                        ' Where the dot groups thousands, it is still a decimal point before the cents.
+                        Dim culture = Globalization.CultureInfo.CurrentCulture
+                        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                        Try
+                            form.txtProductPrice.Text = "14.50"
+                            form.txtProductCost.Text = "1.250"
+                            Click(form.cmdProductSave)
+                        Finally
+                            Threading.Thread.CurrentThread.CurrentCulture = culture
+                        End Try
+                        Assert.True(Until(Function() form.cmdProductSave.Enabled))
+                        Dim saved = DirectCast(form.lstProducts.Items(0).Tag, Models.ProductDto)
+                        Assert.Equal({1450L, 125000L}, {CLng(saved.SellPriceCents), CLng(saved.CostCents)})
                     End Using
                 End Using
             End Sub)
@@ -87,6 +101,32 @@ Public Class ProfileTabTests
                         Assert.True(Until(Function() shows("Completed") AndAlso form.cmdJobReopen.Visible AndAlso Not form.cmdJobComplete.Visible), form.lblStatus.Text)
                         Click(form.cmdJobReopen)
                         Assert.True(Until(Function() shows("Active") AndAlso form.cmdJobComplete.Visible), form.lblStatus.Text)
+                    End Using
+                End Using
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub JobsTabDownloadsEachOfTwoFilesOfOneNameAndSize()
+        OnUiThread(
+            Sub()
+                Using Subscribed()
+                    Using form = Started().Form
+                        Dim client = DradaNor.SelrodexBusinessIntegrationBridge.GetClient()
+                        Task.Run(Function() client.Jobs.CreateAsync("Gate")).GetAwaiter().GetResult()
+                        Dim request = Task.Run(Function() client.Marketplace.Requests.CreateAsync("Gate", "Steel")).Result
+                        form.Show()
+                        Open(form, form.tabJobs)
+                        Assert.True(Until(Function() Names(form.lstJobs).Contains("Gate")))
+                        For Each content In {"rev A", "rev B"}
+                            Dim file = Task.Run(Function() client.Marketplace.Files.UploadForRequestAsync(request.PublicId, New IO.MemoryStream(Text.Encoding.ASCII.GetBytes(content)), "gate.dxf", "text/plain", "drawing")).Result
+                            ' The stand-in links no request to a job, so the row is listed here.
+                            form.lstJobFiles.Items.Add(New ListViewItem(content) With {.Tag = file})
+                            SelectRow(form.lstJobFiles, content)
+                            Click(form.cmdJobFileDownload)
+                            Assert.True(Until(Function() form.lblStatus.Text.StartsWith("Saved to ")), form.lblStatus.Text)
+                            Assert.Equal(content, IO.File.ReadAllText(form.lblStatus.Text.Substring("Saved to ".Length)))
+                        Next
                     End Using
                 End Using
             End Sub)
@@ -183,6 +223,7 @@ Public Class ProfileTabTests
     ''' </summary>
     Friend Shared Sub PostRequest(form As DradaNor.frmSelrodexProfile, title As String, Optional nda As String = Nothing, Optional currency As String = "AUD")
         Open(form, form.tabGetQuotes)
+        Dim postsTwice As Boolean
         AnswerNext(DialogResult.None,
             Sub(dlg)
                 Dim post = DirectCast(dlg, DradaNor.frmPostQuoteRequest)
@@ -197,8 +238,10 @@ Public Class ProfileTabTests
                 End If
                 AnswerNext(DialogResult.OK, Sub(terms) terms.Controls.OfType(Of CheckBox)().First().Checked = True)
                 Click(post.cmdPost)
+                postsTwice = post.cmdPost.Enabled
             End Sub)
         Click(form.cmdPostRequest)
+        Assert.False(postsTwice, "Post stayed enabled while the terms were fetched.")
         Assert.True(Until(Function() Names(form.lstRequests).Contains(title)), form.lblStatus.Text)
     End Sub
 
