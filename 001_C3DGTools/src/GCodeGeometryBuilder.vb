@@ -549,12 +549,12 @@ Public Class GCodeGeometryBuilder
             End If
             Dim accumP2 As Media.Media3D.Point3D = cur.P2
             Dim curOx As Double = dx, curOy As Double = dy, curOz As Double = dz
-            Dim invLen As Double = Math.Sqrt(lenSq)
+            Dim firstLen As Double = Math.Sqrt(lenSq)
             ' After the division, curOx, curOy and curOz form the unit direction of the first
             ' piece. Every later piece is compared with this fixed direction, so gradual curvature
             ' cannot build up past the limit.
-            curOx /= invLen : curOy /= invLen : curOz /= invLen
-            Dim curLen As Double = invLen
+            curOx /= firstLen : curOy /= firstLen : curOz /= firstLen
+            Dim curLen As Double = firstLen
 
             Dim j As Integer = i + 1
             While j < seg.Count

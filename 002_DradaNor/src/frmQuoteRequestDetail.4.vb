@@ -191,15 +191,15 @@ Partial Public Class frmQuoteRequestDetail
         If String.IsNullOrEmpty(_activeBidPublicId) Then Exit Sub
         ' Captured before the await so the response can be checked against the bid it was
         ' requested for.
-        Dim pub = _activeBidPublicId
+        Dim bidPublicId = _activeBidPublicId
         SetMsgStatus("Loading conversation...", False)
         Try
-            Dim list = Await _client.Marketplace.Messages.ListForResponseAsync(pub)
+            Dim list = Await _client.Marketplace.Messages.ListForResponseAsync(bidPublicId)
             ' The user may have switched bids during the await. A result for a bid that is no
             ' longer active is dropped, so its thread is never rendered or marked as loaded.
-            If pub <> _activeBidPublicId Then Exit Sub
+            If bidPublicId <> _activeBidPublicId Then Exit Sub
             RenderConversation(list)
-            _messagesLoadedFor = pub
+            _messagesLoadedFor = bidPublicId
             SetMsgStatus(If(list.Count = 0, "No messages yet. Start the conversation.",
                             $"{list.Count} message{If(list.Count = 1, "", "s")}."), False)
         Catch ex As Exception

@@ -75,10 +75,10 @@ Partial Public Class frmQuoteRequestDetail
         Try
             ' Server contract uses currency_cents (BIGINT). Convert dollars → cents at
             ' the API boundary so the rest of the form stays in user-friendly dollars.
-            Dim currencyCents As Long = CLng(amount * 100D)
+            Dim amountCents As Long = CLng(amount * 100D)
             Await _client.Marketplace.Responses.SubmitAsync(
                 _requestPublicId,
-                currencyCents,
+                amountCents,
                 Nothing,
                 leadDays,
                 If(String.IsNullOrWhiteSpace(txtBidMessage.Text), Nothing, txtBidMessage.Text.Trim()))

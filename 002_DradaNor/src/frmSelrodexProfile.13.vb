@@ -39,15 +39,15 @@ Partial Public Class frmSelrodexProfile
         ' The picker shows local time, which is converted to UTC. An unchecked box sends Nothing
         ' whatever the picker shows.
         If chkJobHasDue.Checked Then dueUtc = dtpJobDue.Value.ToUniversalTime()
-        Dim remStamp As DateTime? = Nothing
-        If chkJobHasReminder.Checked Then remStamp = dtpJobReminder.Value.ToUniversalTime()
+        Dim reminderUtc As DateTime? = Nothing
+        If chkJobHasReminder.Checked Then reminderUtc = dtpJobReminder.Value.ToUniversalTime()
         Dim reminderOffset As Integer? = Nothing
         ' A zero offset is sent as Nothing rather than 0.
         If numJobReminderOffset.Value > 0D Then reminderOffset = CInt(numJobReminderOffset.Value)
         Dim priority As Integer = CInt(numJobPriority.Value)
         ' The rate becomes whole cents. Decimal Math.Round uses banker's rounding, so 12.345
         ' becomes 1234.5 and then 1234, while 12.355 becomes 1235.5 and then 1236.
-        Dim quotedCents As Long = CLng(Math.Round(numJobRate.Value * 100D))
+        Dim rateCents As Long = CLng(Math.Round(numJobRate.Value * 100D))
         ' Blank notes are sent as Nothing, and other notes are trimmed.
         Dim notes As String = If(String.IsNullOrWhiteSpace(txtJobNotes.Text), Nothing, txtJobNotes.Text.Trim())
 
@@ -63,9 +63,9 @@ Partial Public Class frmSelrodexProfile
             If _selectedJob Is Nothing Then
                 ' New jobs ship in AUD; a future currency picker can thread a
                 ' param through without breaking the contract.
-                saved = Await _client.Jobs.CreateAsync(nameStr, clientPublicId, quotedCents, "AUD", notes, dueUtc, remStamp, reminderOffset, priority)
+                saved = Await _client.Jobs.CreateAsync(nameStr, clientPublicId, rateCents, "AUD", notes, dueUtc, reminderUtc, reminderOffset, priority)
             Else
-                saved = Await _client.Jobs.UpdateAsync(_selectedJob.PublicId, nameStr, clientPublicId, quotedCents, "AUD", notes, dueUtc, remStamp, reminderOffset, priority)
+                saved = Await _client.Jobs.UpdateAsync(_selectedJob.PublicId, nameStr, clientPublicId, rateCents, "AUD", notes, dueUtc, reminderUtc, reminderOffset, priority)
             End If
             lblJobEditStatus.ForeColor = Drawing.Color.SeaGreen
             lblJobEditStatus.Text = "Saved."

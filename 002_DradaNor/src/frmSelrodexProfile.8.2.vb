@@ -60,11 +60,11 @@ Partial Public Class frmSelrodexProfile
             RenderJobsList()
             ShowStatus($"{_jobsRows.Count.ToString} job(s).", False)
 
-        Catch oops As SelrodexApiException When oops.StatusCode = 402
-            HandleTierGate(lstJobs, oops, "Job pipeline is part of the Business plan.")
+        Catch ex As SelrodexApiException When ex.StatusCode = 402
+            HandleTierGate(lstJobs, ex, "Job pipeline is part of the Business plan.")
 
-        Catch onoes As Exception
-            ShowStatus($"Load failed: {onoes.Message}", True)
+        Catch ex As Exception
+            ShowStatus($"Load failed: {ex.Message}", True)
         Finally
             WithBusy(False, Nothing)
         End Try
@@ -159,8 +159,8 @@ Partial Public Class frmSelrodexProfile
         Try
             Dim savedPath As String = Await EnsureJobFileCachedAsync(f)
             ShowStatus($"Saved to {savedPath}", False)
-        Catch oops As Exception
-            ShowStatus($"Download failed: {oops.Message}", True)
+        Catch ex As Exception
+            ShowStatus($"Download failed: {ex.Message}", True)
         Finally
             WithBusy(False, Nothing)
         End Try

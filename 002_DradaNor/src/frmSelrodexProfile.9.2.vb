@@ -59,7 +59,7 @@ Partial Public Class frmSelrodexProfile
         Dim priority = CInt(numJobPriority.Value)
         ' The rate is sent in cents. Math.Round on a Decimal rounds halves to even, so 45.50
         ' becomes 4550 and 12.345 becomes 1234.
-        Dim rateMlsValue = CLng(Math.Round(numJobRate.Value * 100))
+        Dim rateCents = CLng(Math.Round(numJobRate.Value * 100))
         ' Notes of only whitespace are sent as Nothing rather than as an empty string.
         Dim notes = If(String.IsNullOrWhiteSpace(txtJobNotes.Text), Nothing,
                        txtJobNotes.Text.Trim)
@@ -71,14 +71,14 @@ Partial Public Class frmSelrodexProfile
             Dim result As JobDto
             If _selectedJob Is Nothing Then
                 result = Await _client.Jobs.CreateAsync(name, clientId,
-                                                        rateMlsValue, "AUD",
+                                                        rateCents, "AUD",
                                                         notes,
                                                         dueAt, reminderAt,
                                                         remOffset,
                                                         priority, CancellationToken.None)
             Else
                 result = Await _client.Jobs.UpdateAsync(_selectedJob.PublicId, name, clientId,
-                                                        rateMlsValue, "AUD", notes,
+                                                        rateCents, "AUD", notes,
                                                         dueAt, reminderAt, remOffset, priority,
                                                         CancellationToken.None)
             End If

@@ -784,15 +784,15 @@ Namespace BusinessImport
                 New JProperty("duplicate_in_file", countOf(StagedStatus.Duplicate)),
                 New JProperty("problem", countOf(StagedStatus.Problem)),
                 New JProperty("match_mode", import.MatchMode))
-            Dim newOnes = rows.Where(Function(r) r.Ref IsNot Nothing).ToList()
-            If newOnes.Count > 0 Then summary("new_suppliers") = New JArray(newOnes.Select(Function(r) r.Name))
+            Dim newSuppliers = rows.Where(Function(r) r.Ref IsNot Nothing).ToList()
+            If newSuppliers.Count > 0 Then summary("new_suppliers") = New JArray(newSuppliers.Select(Function(r) r.Name))
             If import.Notes.Count > 0 Then summary("notes") = New JArray(import.Notes)
             ' The sample holds the first 10 New or Update rows, unchanged updates included.
             ' needs_a_look holds up to 15 rows that are problems, checks or in-file duplicates, or
             ' whose notes contain "not ".
             summary("sample") = New JArray(resolved.Where(Function(r) r.Status = StagedStatus.[New] OrElse r.Status = StagedStatus.Update).Take(10).Select(Function(r) RowJson(import, r)))
-            Dim hard = resolved.Where(Function(r) r.Status = StagedStatus.Problem OrElse r.Status = StagedStatus.Check OrElse r.Status = StagedStatus.Duplicate OrElse r.Notes.Any(Function(n) n.Contains("not "))).Take(15).ToList()
-            If hard.Count > 0 Then summary("needs_a_look") = New JArray(hard.Select(Function(r) RowJson(import, r)))
+            Dim needsALook = resolved.Where(Function(r) r.Status = StagedStatus.Problem OrElse r.Status = StagedStatus.Check OrElse r.Status = StagedStatus.Duplicate OrElse r.Notes.Any(Function(n) n.Contains("not "))).Take(15).ToList()
+            If needsALook.Count > 0 Then summary("needs_a_look") = New JArray(needsALook.Select(Function(r) RowJson(import, r)))
             summary("next") = "Tell the user briefly what will happen (counts, anything odd), then call selrodex_business_commit_import with this import_id. A preview window opens for them to check and confirm; nothing is written until they click Import there. To fix the mapping, call selrodex_business_stage_import again."
             Return summary
         End Function

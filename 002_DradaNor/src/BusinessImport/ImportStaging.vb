@@ -63,18 +63,18 @@ Namespace BusinessImport
             Dim firstData As Integer = If(headerRow >= 0, headerRow + 1, 0)
             ' What a record's fields usually run to, so a lone word at the top can be a group
             ' label rather than the start of a record.
-            Dim usual As New List(Of Integer)()
+            Dim filledCounts As New List(Of Integer)()
             ' First pass: count the filled cells of every non-blank data row. The count is used
             ' only to judge what a normal record looks like.
             For r As Integer = firstData To sheet.Rows.Count - 1
                 Dim filled As Integer = sheet.Rows(r).Count(Function(c) Not String.IsNullOrWhiteSpace(c))
-                If filled > 0 Then usual.Add(filled)
+                If filled > 0 Then filledCounts.Add(filled)
             Next
-            usual.Sort()
+            filledCounts.Sort()
             ' This takes the middle of the sorted counts. For counts 1,5,6,6 it reads index 4\2=2,
             ' which is 6. For counts 1,1,5 it reads index 1, which is 1, so typical is below 2 and
             ' single-cell rows are kept as records, not labels.
-            Dim typical As Integer = If(usual.Count = 0, 0, usual(usual.Count \ 2))
+            Dim typical As Integer = If(filledCounts.Count = 0, 0, filledCounts(filledCounts.Count \ 2))
 
             ' A row is two kinds of thing. A record fills in much of its layout. A group label
             ' fills in one cell: a single word that names the group the records below fall into.
@@ -364,7 +364,7 @@ Namespace BusinessImport
 
                 ' The group heading the row sat under, the supplier and the material, pulled
                 ' out so the name can be worked out next.
-                Dim raggedSection As String = Take(cells, "__section")
+                Dim sectionLabel As String = Take(cells, "__section")
                 Dim supplierName As String = Take(cells, "supplier")
                 Dim materialText As String = Take(cells, "material")
                 Dim stockRef As String = Take(cells, "stock_item")
@@ -393,28 +393,28 @@ Namespace BusinessImport
                 End If
                 ' The group label becomes a product's category only when the row has no category
                 ' of its own.
-                If kind.Name = "product" AndAlso raggedSection IsNot Nothing AndAlso Not cells.ContainsKey("category") Then
-                    cells("category") = raggedSection
+                If kind.Name = "product" AndAlso sectionLabel IsNot Nothing AndAlso Not cells.ContainsKey("category") Then
+                    cells("category") = sectionLabel
                 End If
-                If kind.Name = "stock" AndAlso raggedSection IsNot Nothing Then
+                If kind.Name = "stock" AndAlso sectionLabel IsNot Nothing Then
                     ' For stock the label becomes the item type only if ImportFields.ItemType
                     ' accepts it.
-                    If Not cells.ContainsKey("item_type") AndAlso ImportFields.ItemType(raggedSection) IsNot Nothing Then
-                        cells("item_type") = raggedSection
+                    If Not cells.ContainsKey("item_type") AndAlso ImportFields.ItemType(sectionLabel) IsNot Nothing Then
+                        cells("item_type") = sectionLabel
                     End If
                     ' The label becomes the material only when the row named none and it matches
                     ' one of the account's material types.
                     If materialText Is Nothing AndAlso existing IsNot Nothing AndAlso
-                       ImportFields.MatchMaterial(raggedSection, existing.MaterialTypes) IsNot Nothing Then
-                        materialText = raggedSection
+                       ImportFields.MatchMaterial(sectionLabel, existing.MaterialTypes) IsNot Nothing Then
+                        materialText = sectionLabel
                     End If
                 End If
                 ' For these kinds the group label has no field to go into, so it is kept as a
                 ' "Group:" note line.
                 If kind.Name = "client" OrElse kind.Name = "supplier" OrElse kind.Name = "equipment" Then
-                    If raggedSection IsNot Nothing Then Append(cells, "notes", "Group: " & raggedSection, vbCrLf)
+                    If sectionLabel IsNot Nothing Then Append(cells, "notes", "Group: " & sectionLabel, vbCrLf)
                 End If
-                Dim makeAdd As New List(Of String)()
+                Dim unreadCells As New List(Of String)()
                 ' Every remaining cell with a real (non-Pseudo) field is cleaned by
                 ' ImportFields.Clean, which yields a typed value, a problem or an explanation of
                 ' how the text was read. A problem keeps the raw text for the notes and leaves the
@@ -427,7 +427,7 @@ Namespace BusinessImport
                     Dim value As Object = ImportFields.Clean(field, kv.Value, problem, understood)
                     If problem IsNot Nothing Then
                         row.Notes.Add(problem & " (kept in notes)")
-                        makeAdd.Add(field.Label & ": " & kv.Value)
+                        unreadCells.Add(field.Label & ": " & kv.Value)
                     Else
                         If understood IsNot Nothing Then row.Notes.Add(understood)
                         If value IsNot Nothing Then row.Values(field.Name) = value
@@ -438,7 +438,7 @@ Namespace BusinessImport
                 ' information is lost.
                 Dim existingNotes As String = GetValueOrDefault(cells, "notes")
                 Dim joinedNotes As String = String.Join(vbCrLf,
-                    {existingNotes, String.Join(vbCrLf, makeAdd)}.Where(Function(s) Not String.IsNullOrWhiteSpace(s)))
+                    {existingNotes, String.Join(vbCrLf, unreadCells)}.Where(Function(s) Not String.IsNullOrWhiteSpace(s)))
                 If joinedNotes.Length > 0 Then row.Values("notes") = joinedNotes
 
                 ' Which supplier a stock row comes from.
@@ -520,10 +520,10 @@ Namespace BusinessImport
                           String.Join(", ", unknownMaterial.Take(12)) & If(unknownMaterial.Count > 12, ", ...", "") & ".")
             End If
 
-            ' laid is built before Match runs but holds the same row objects, so the statuses
+            ' allRows is built before Match runs but holds the same row objects, so the statuses
             ' Match sets show through it. Invented supplier rows are placed first and are not
             ' passed to Match.
-            Dim laid As List(Of StagedRow) = addedSuppliers.Concat(rows).ToList()
+            Dim allRows As List(Of StagedRow) = addedSuppliers.Concat(rows).ToList()
             Match(kind, rows, existing)
             If addedSuppliers.Count > 0 Then
                 notes.Add(addedSuppliers.Count & " supplier(s) named in the list are not on the account yet " &
@@ -533,12 +533,12 @@ Namespace BusinessImport
 
             ' The suppliers the stock list names come first, then the rows; each is numbered
             ' for display.
-            For r As Integer = 0 To laid.Count - 1
+            For r As Integer = 0 To allRows.Count - 1
                 ' Index is 1-based across the combined list. Two invented suppliers and five rows
                 ' give the suppliers 1 and 2 and the rows 3 to 7.
-                laid(r).Index = r + 1
+                allRows(r).Index = r + 1
             Next
-            Return laid
+            Return allRows
         End Function
 
         ''' <summary>Adds a line to a row's notes, keeping what is already there.</summary>
@@ -723,8 +723,8 @@ Namespace BusinessImport
         ''' Names what a match was made by: the type of the first shared strong key, with "sku" and
         ''' "abn" shown in capitals, or "name" when none is shared.
         ''' </summary>
-        Private Function StrongWhat(k As Known, me_ As Known) As String
-            Dim [shared] As String = k.Strong.Intersect(me_.Strong).FirstOrDefault()
+        Private Function StrongWhat(k As Known, rowKeys As Known) As String
+            Dim [shared] As String = k.Strong.Intersect(rowKeys.Strong).FirstOrDefault()
             Return If([shared] Is Nothing, "name", [shared].Split(":"c)(0).Replace("sku", "SKU").Replace("abn", "ABN"))
         End Function
 
@@ -732,10 +732,10 @@ Namespace BusinessImport
         ''' Returns the first key type, checked in the order email, ABN, SKU, serial, that both
         ''' sides carry with different values. Returns Nothing when no such type exists.
         ''' </summary>
-        Private Function ConflictingKey(k As Known, me_ As Known) As String
+        Private Function ConflictingKey(k As Known, rowKeys As Known) As String
             For Each tag In {"email", "abn", "sku", "serial"}
                 Dim a As String = k.Strong.FirstOrDefault(Function(s) s.StartsWith(tag & ":"))
-                Dim b As String = me_.Strong.FirstOrDefault(Function(s) s.StartsWith(tag & ":"))
+                Dim b As String = rowKeys.Strong.FirstOrDefault(Function(s) s.StartsWith(tag & ":"))
                 If a IsNot Nothing AndAlso b IsNot Nothing AndAlso a <> b Then Return If(tag = "abn", "ABN", If(tag = "sku", "SKU", If(tag = "serial", "serial number", tag)))
             Next
             Return Nothing
@@ -791,10 +791,10 @@ Namespace BusinessImport
             Dim handled As New List(Of Tuple(Of StagedRow, Known))()
             For Each row In rows
                 If row.Status = StagedStatus.Problem Then Continue For
-                Dim me_ As Known = KeysOf(kind.Name, row.Values)
+                Dim rowKeys As Known = KeysOf(kind.Name, row.Values)
                 ' A later row that SameThing ties to an earlier row becomes a Duplicate and is
                 ' unticked. It is never compared with the account.
-                Dim already = handled.FirstOrDefault(Function(s) SameThing(s.Item2, me_))
+                Dim already = handled.FirstOrDefault(Function(s) SameThing(s.Item2, rowKeys))
                 If already IsNot Nothing Then
                     row.Status = StagedStatus.Duplicate : row.Include = False : row.DuplicateOf = already.Item1.SourceRow
                     row.Notes.Insert(0, "same as row " & already.Item1.SourceRow & " of the file (its details were added to that row)")
@@ -806,27 +806,27 @@ Namespace BusinessImport
                     Next
                     Continue For
                 End If
-                handled.Add(Tuple.Create(row, me_))
-                ' off is the first account record sharing a strong key. byWeak is the first with
+                handled.Add(Tuple.Create(row, rowKeys))
+                ' byStrongKey is the first record sharing a strong key. byName is the first with
                 ' the same name key, looked for only when the row has a name. A strong-key match
                 ' wins when both exist.
-                Dim off = records.FirstOrDefault(Function(x) x.Strong.Intersect(me_.Strong).Any())
-                Dim byWeak As Known = If(me_.NameKey.Length = 0, Nothing,
-                                   records.FirstOrDefault(Function(x) x.NameKey = me_.NameKey))
-                Dim hit As Known = If(off, byWeak)
+                Dim byStrongKey = records.FirstOrDefault(Function(x) x.Strong.Intersect(rowKeys.Strong).Any())
+                Dim byName As Known = If(rowKeys.NameKey.Length = 0, Nothing,
+                                   records.FirstOrDefault(Function(x) x.NameKey = rowKeys.NameKey))
+                Dim hit As Known = If(byStrongKey, byName)
                 ' With no match the row is new. A shared phone or website only adds a note,
                 ' because weak keys are never treated as a match.
                 If hit Is Nothing Then
                     row.Status = StagedStatus.[New] : row.Include = True
-                    Dim sameAnother As Known = records.FirstOrDefault(Function(x) x.Weak.Intersect(me_.Weak).Any())
-                    If sameAnother IsNot Nothing Then row.Notes.Add("same phone or website as '" & sameAnother.Name & "' already on your account")
+                    Dim byWeakKey As Known = records.FirstOrDefault(Function(x) x.Weak.Intersect(rowKeys.Weak).Any())
+                    If byWeakKey IsNot Nothing Then row.Notes.Add("same phone or website as '" & byWeakKey.Name & "' already on your account")
                 Else
                     ' The matched record is stored on the row so ChangedFields can compare field
                     ' by field and BuildRequest can send an update.
                     row.MatchPublicId = hit.PublicId
                     row.MatchName = hit.Name
                     row.Existing = hit.Dto
-                    Dim conflicting As String = ConflictingKey(hit, me_)
+                    Dim conflicting As String = ConflictingKey(hit, rowKeys)
                     ' The checks run in order. Nothing to change, judged in overwrite mode
                     ' whatever mode the import uses, makes the row Same. Strong key and name
                     ' pointing at different records means Check. So does a differing strong key.
@@ -835,20 +835,20 @@ Namespace BusinessImport
                     If ChangedFields(kind, row, "overwrite").Count = 0 Then
                         row.Status = StagedStatus.Same : row.Include = False
                         row.Notes.Insert(0, "already on your account as '" & hit.Name & "', nothing new")
-                    ElseIf off IsNot Nothing AndAlso byWeak IsNot Nothing AndAlso off IsNot byWeak Then
+                    ElseIf byStrongKey IsNot Nothing AndAlso byName IsNot Nothing AndAlso byStrongKey IsNot byName Then
                         row.Status = StagedStatus.Check : row.Include = True
-                        row.Notes.Insert(0, "matches '" & off.Name & "' by " & StrongWhat(off, me_) & " but '" & byWeak.Name & "' by name")
+                        row.Notes.Insert(0, "matches '" & byStrongKey.Name & "' by " & StrongWhat(byStrongKey, rowKeys) & " but '" & byName.Name & "' by name")
 
                     ElseIf conflicting IsNot Nothing Then
                         row.Status = StagedStatus.Check : row.Include = True
                         row.Notes.Insert(0, "matches '" & hit.Name & "' but the " & conflicting & " differs")
 
-                    ElseIf off Is Nothing OrElse ImportFields.NameKey(hit.Name) = ImportFields.NameKey(TryCast(row.Values.GetValueOrDefault(kind.NameField), String)) Then
+                    ElseIf byStrongKey Is Nothing OrElse ImportFields.NameKey(hit.Name) = ImportFields.NameKey(TryCast(row.Values.GetValueOrDefault(kind.NameField), String)) Then
                         row.Status = StagedStatus.Update : row.Include = True
                         row.Notes.Insert(0, "already on your account as '" & hit.Name & "'")
                     Else
                         row.Status = StagedStatus.Check : row.Include = True
-                        row.Notes.Insert(0, "matches '" & hit.Name & "' by " & StrongWhat(hit, me_) & " (different name)")
+                        row.Notes.Insert(0, "matches '" & hit.Name & "' by " & StrongWhat(hit, rowKeys) & " (different name)")
                     End If
                 End If
             Next
@@ -1063,11 +1063,11 @@ Namespace BusinessImport
             Dim out As New List(Of ImportRowDto)()
             ' An invented supplier is sent only when it is ticked and some ticked row still refers
             ' to it. sent records the refs actually created, so no row refers to one that was not.
-            Dim laidSupplier As New HashSet(Of String)(
+            Dim usedSupplierRefs As New HashSet(Of String)(
                 From r In import.Rows Where r.Include AndAlso r.SupplierRef IsNot Nothing Select r.SupplierRef)
             Dim sent As New HashSet(Of String)()
             For Each s In import.Rows.Where(Function(r) r.Ref IsNot Nothing)
-                If Not s.Include OrElse Not laidSupplier.Contains(s.Ref) Then Continue For
+                If Not s.Include OrElse Not usedSupplierRefs.Contains(s.Ref) Then Continue For
                 ' Supplier creates go first in the list, so the rows after them can use
                 ' supplier_ref to point at them.
                 Dim add As New ImportRowDto With {.Kind = "supplier", .Action = "create", .Ref = s.Ref}

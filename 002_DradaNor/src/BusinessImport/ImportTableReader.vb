@@ -62,12 +62,12 @@ Namespace BusinessImport
                 Case Else
                     ' ReadHead returns fewer bytes for a short file, which is why each test checks
                     ' Length first. A file under four bytes always ends up in ReadDelimited.
-                    Dim mag = ReadHead(path, 8)
+                    Dim magic = ReadHead(path, 8)
                     ' The two-byte zip signature sends the file to the OpenXML reader even when it
                     ' is named .csv or .txt.
-                    If mag.Length >= 4 AndAlso mag(0) = &H50 AndAlso mag(1) = &H4B Then
+                    If magic.Length >= 4 AndAlso magic(0) = &H50 AndAlso magic(1) = &H4B Then
                         wb = ReadXlsx(path)
-                    ElseIf mag.Length >= 8 AndAlso mag(0) = &HD0 AndAlso mag(1) = &HCF Then
+                    ElseIf magic.Length >= 8 AndAlso magic(0) = &HD0 AndAlso magic(1) = &HCF Then
                         wb = ReadXlsViaExcel(path)
                     Else
                         wb = ReadDelimited(path)
@@ -89,16 +89,16 @@ Namespace BusinessImport
         Public Function GuessHeaderRow(ByVal s As ImportSheet) As Integer
             ' Only the top 30 rows count, both for finding the fullest row and for the candidate
             ' scan.
-            Dim useful = Math.Min(s.Rows.Count, 30)
-            If useful = 0 Then Return -1
+            Dim rowsToScan = Math.Min(s.Rows.Count, 30)
+            If rowsToScan = 0 Then Return -1
             Dim maxFilled As Integer = 0
-            For i = 0 To useful - 1 : maxFilled = Math.Max(maxFilled, Filled(s.Rows(i))) : Next
+            For i = 0 To rowsToScan - 1 : maxFilled = Math.Max(maxFilled, Filled(s.Rows(i))) : Next
             ' Top rows that exist but are all blank are treated like an empty sheet.
             If maxFilled = 0 Then Return -1
             ' Half the fullest row, rounded up, with a floor of 2 once the fullest row has 2 or
             ' more cells. Fullest 7 gives max(2, 4) = 4; fullest 3 gives 2; fullest 1 gives 1.
             Dim minFill As Integer = Math.Max(If(maxFilled >= 2, 2, 1), CInt(Math.Ceiling(maxFilled * 0.5)))
-            For i = 0 To useful - 1
+            For i = 0 To rowsToScan - 1
                 Dim r = s.Rows(i)
                 Dim f = Filled(r)
                 If f < minFill Then Continue For
@@ -542,11 +542,11 @@ Namespace BusinessImport
                 If nonzero.Count = 0 Then Continue For
                 ' The most common count across the sample, + 10x that count = a spine applied to MANY
                 ' lines consistently, beats a high one-off singleton from prose punctuation.
-                Dim domCount = nonzero.GroupBy(Function(c) c).OrderByDescending(Function(g) g.Count()).First()
+                Dim dominant = nonzero.GroupBy(Function(c) c).OrderByDescending(Function(g) g.Count()).First()
                 ' Lines with counts {3, 3, 3, 3, 5} give a dominant count of 3 seen 4 times, so
                 ' 4*10 + 3 = 43. A single line with one ";" scores 11. Ties keep the earlier
                 ' candidate because the test is strictly greater.
-                Dim score As Double = domCount.Count() * 10.0 + domCount.Key
+                Dim score As Double = dominant.Count() * 10.0 + dominant.Key
                 If score > bestScore Then
                     bestScore = score : best = d
                 End If
@@ -667,15 +667,15 @@ Namespace BusinessImport
                         Case "TEL" : If ptypes.Contains("CELL") OrElse ptypes.Contains("MOBILE") Then SetOnce(card, "Mobile", value) Else SetOnce(card, "Phone", value)
                         ' ADR parts follow the vCard order: PO box; extended; street; locality;
                         ' region; postal code; country.
-                        Case "ADR" : Dim ap = value.Split(";"c)
+                        Case "ADR" : Dim addressParts = value.Split(";"c)
                             ' The first three parts are joined by single spaces with blank parts
                             ' left out, so ";;1 Main St" gives "1 Main St".
-                            Dim street = String.Join(" ", New String() {If(ap.Length > 0, ap(0), ""), If(ap.Length > 1, ap(1), ""), If(ap.Length > 2, ap(2), "")}.Where(Function(x) x.Trim().Length > 0)).Trim()
+                            Dim street = String.Join(" ", New String() {If(addressParts.Length > 0, addressParts(0), ""), If(addressParts.Length > 1, addressParts(1), ""), If(addressParts.Length > 2, addressParts(2), "")}.Where(Function(x) x.Trim().Length > 0)).Trim()
                             SetOnce(card, "Street", street)
-                            If ap.Length > 3 Then SetOnce(card, "City", ap(3).Trim())
-                            If ap.Length > 4 Then SetOnce(card, "State", ap(4).Trim())
-                            If ap.Length > 5 Then SetOnce(card, "Postcode", ap(5).Trim())
-                            If ap.Length > 6 Then SetOnce(card, "Country", ap(6).Trim())
+                            If addressParts.Length > 3 Then SetOnce(card, "City", addressParts(3).Trim())
+                            If addressParts.Length > 4 Then SetOnce(card, "State", addressParts(4).Trim())
+                            If addressParts.Length > 5 Then SetOnce(card, "Postcode", addressParts(5).Trim())
+                            If addressParts.Length > 6 Then SetOnce(card, "Country", addressParts(6).Trim())
                         Case "URL" : SetOnce(card, "Website", value)
                         Case "NOTE" : SetOnce(card, "Notes", value)
                     End Select
