@@ -160,7 +160,7 @@ Partial Class frmSelrodexProfile
         Me.numJobReminderOffset.Maximum = New Decimal(New Integer() {365, 0, 0, 0})
         Me.numJobReminderOffset.Name = "numJobReminderOffset"
         Me.numJobReminderOffset.Size = New System.Drawing.Size(60, 23)
-        Me.numJobReminderOffset.TabIndex = FeedbackMaxFiles
+        Me.numJobReminderOffset.TabIndex = 12
         '
         'lblJobPriorityLabel
         '
@@ -605,7 +605,7 @@ Partial Class frmSelrodexProfile
         Me.lblClientTaxesLabel.Location = New System.Drawing.Point(10, 310)
         Me.lblClientTaxesLabel.Name = "lblClientTaxesLabel"
         Me.lblClientTaxesLabel.Size = New System.Drawing.Size(97, 15)
-        Me.lblClientTaxesLabel.TabIndex = FeedbackMaxFiles
+        Me.lblClientTaxesLabel.TabIndex = 12
         Me.lblClientTaxesLabel.Text = "Applicable taxes"
         '
         'chkClientTaxes
@@ -1087,7 +1087,7 @@ Partial Class frmSelrodexProfile
         Me.lblStockReorderLabel.Location = New System.Drawing.Point(220, 112)
         Me.lblStockReorderLabel.Name = "lblStockReorderLabel"
         Me.lblStockReorderLabel.Size = New System.Drawing.Size(67, 15)
-        Me.lblStockReorderLabel.TabIndex = FeedbackMaxFiles
+        Me.lblStockReorderLabel.TabIndex = 12
         Me.lblStockReorderLabel.Text = "Reorder at"
         '
         'numStockReorder

@@ -96,7 +96,7 @@ Partial Class frmSelrodexProfile
         Me.lblEqLocationLabel.Location = New System.Drawing.Point(10, 158)
         Me.lblEqLocationLabel.Name = "lblEqLocationLabel"
         Me.lblEqLocationLabel.Size = New System.Drawing.Size(54, 15)
-        Me.lblEqLocationLabel.TabIndex = FeedbackMaxFiles
+        Me.lblEqLocationLabel.TabIndex = 12
         Me.lblEqLocationLabel.Text = "Location"
         '
         'txtEqLocation
@@ -372,7 +372,7 @@ Partial Class frmSelrodexProfile
         Me.lblTeamEditStatus.Location = New System.Drawing.Point(13, 407)
         Me.lblTeamEditStatus.Name = "lblTeamEditStatus"
         Me.lblTeamEditStatus.Size = New System.Drawing.Size(0, 15)
-        Me.lblTeamEditStatus.TabIndex = FeedbackMaxFiles
+        Me.lblTeamEditStatus.TabIndex = 12
         '
         'cmdInviteSend
         '
@@ -455,7 +455,7 @@ Partial Class frmSelrodexProfile
         'lblFeedbackType
         '
         Me.lblFeedbackType.AutoSize = True
-        Me.lblFeedbackType.Location = New System.Drawing.Point(FeedbackMaxFiles, 60)
+        Me.lblFeedbackType.Location = New System.Drawing.Point(12, 60)
         Me.lblFeedbackType.Name = "lblFeedbackType"
         Me.lblFeedbackType.Size = New System.Drawing.Size(142, 15)
         Me.lblFeedbackType.TabIndex = 33
@@ -466,7 +466,7 @@ Partial Class frmSelrodexProfile
         Me.cmbFeedbackType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbFeedbackType.FormattingEnabled = True
         Me.cmbFeedbackType.Items.AddRange(New Object() {"A bug or problem", "A feature request or idea"})
-        Me.cmbFeedbackType.Location = New System.Drawing.Point(FeedbackMaxFiles, 78)
+        Me.cmbFeedbackType.Location = New System.Drawing.Point(12, 78)
         Me.cmbFeedbackType.Name = "cmbFeedbackType"
         Me.cmbFeedbackType.Size = New System.Drawing.Size(210, 23)
         Me.cmbFeedbackType.TabIndex = 34
@@ -474,7 +474,7 @@ Partial Class frmSelrodexProfile
         'lblFeedbackSubject
         '
         Me.lblFeedbackSubject.AutoSize = True
-        Me.lblFeedbackSubject.Location = New System.Drawing.Point(FeedbackMaxFiles, 110)
+        Me.lblFeedbackSubject.Location = New System.Drawing.Point(12, 110)
         Me.lblFeedbackSubject.Name = "lblFeedbackSubject"
         Me.lblFeedbackSubject.Size = New System.Drawing.Size(88, 15)
         Me.lblFeedbackSubject.TabIndex = 35
@@ -482,7 +482,7 @@ Partial Class frmSelrodexProfile
         '
         'txtFeedbackSubject
         '
-        Me.txtFeedbackSubject.Location = New System.Drawing.Point(FeedbackMaxFiles, 128)
+        Me.txtFeedbackSubject.Location = New System.Drawing.Point(12, 128)
         Me.txtFeedbackSubject.MaxLength = 200
         Me.txtFeedbackSubject.Name = "txtFeedbackSubject"
         Me.txtFeedbackSubject.Size = New System.Drawing.Size(448, 23)
@@ -491,7 +491,7 @@ Partial Class frmSelrodexProfile
         'lblFeedbackHint
         '
         Me.lblFeedbackHint.ForeColor = System.Drawing.Color.DimGray
-        Me.lblFeedbackHint.Location = New System.Drawing.Point(FeedbackMaxFiles, 158)
+        Me.lblFeedbackHint.Location = New System.Drawing.Point(12, 158)
         Me.lblFeedbackHint.Name = "lblFeedbackHint"
         Me.lblFeedbackHint.Size = New System.Drawing.Size(448, 48)
         Me.lblFeedbackHint.TabIndex = 37
@@ -505,7 +505,7 @@ Partial Class frmSelrodexProfile
         Me.txtFeedbackMessage.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.txtFeedbackMessage.Location = New System.Drawing.Point(FeedbackMaxFiles, 208)
+        Me.txtFeedbackMessage.Location = New System.Drawing.Point(12, 208)
         Me.txtFeedbackMessage.MaxLength = 60000
         Me.txtFeedbackMessage.Multiline = True
         Me.txtFeedbackMessage.Name = "txtFeedbackMessage"
@@ -517,7 +517,7 @@ Partial Class frmSelrodexProfile
         '
         Me.cmdFeedbackSubmit.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.cmdFeedbackSubmit.ButtonTheme = SButton.CButton.Themes.Material
-        Me.cmdFeedbackSubmit.Location = New System.Drawing.Point(FeedbackMaxFiles, 462)
+        Me.cmdFeedbackSubmit.Location = New System.Drawing.Point(12, 462)
         Me.cmdFeedbackSubmit.Name = "cmdFeedbackSubmit"
         Me.cmdFeedbackSubmit.ShowTextEffects = False
         Me.cmdFeedbackSubmit.Size = New System.Drawing.Size(170, 38)

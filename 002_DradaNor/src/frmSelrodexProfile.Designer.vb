@@ -551,7 +551,7 @@ Partial Class frmSelrodexProfile
         Me.lblVerifiedValue.AutoSize = True
         Me.lblVerifiedValue.Location = New System.Drawing.Point(155, 113)
         Me.lblVerifiedValue.Name = "lblVerifiedValue"
-        Me.lblVerifiedValue.Size = New System.Drawing.Size(FeedbackMaxFiles, 15)
+        Me.lblVerifiedValue.Size = New System.Drawing.Size(12, 15)
         Me.lblVerifiedValue.TabIndex = 6
         Me.lblVerifiedValue.Text = "?"
         '
@@ -632,7 +632,7 @@ Partial Class frmSelrodexProfile
         Me.lblPrioritySupportTitle.Location = New System.Drawing.Point(17, 206)
         Me.lblPrioritySupportTitle.Name = "lblPrioritySupportTitle"
         Me.lblPrioritySupportTitle.Size = New System.Drawing.Size(232, 25)
-        Me.lblPrioritySupportTitle.TabIndex = FeedbackMaxFiles
+        Me.lblPrioritySupportTitle.TabIndex = 12
         Me.lblPrioritySupportTitle.Text = "Priority Support Balance"
         '
         'lblBalanceLabel
