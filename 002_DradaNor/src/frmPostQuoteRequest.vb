@@ -12,7 +12,7 @@ Public Class frmPostQuoteRequest
     ''' 50 * 1024 * 1024 = 52,428,800 bytes. This limit applies to the NDA and to each queued file
     ''' on its own.
     ''' </summary>
-    Private Const MaxFileBytes As Long = CLng(50 * 1024 * 1024)
+    Private Const MaxFileBytes As Long = 50L * 1024 * 1024
 
     Private _client As SelrodexBusinessClient
     Private _ndaFile As String

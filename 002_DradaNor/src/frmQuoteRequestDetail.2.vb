@@ -33,7 +33,7 @@ Partial Public Class frmQuoteRequestDetail
                 item.SubItems.Add(If(String.IsNullOrEmpty(f.OwnerDisplayName), ".", f.OwnerDisplayName))
                 item.SubItems.Add(f.UploadedAt.ToLocalTime().ToString("yyyy-MM-dd HH:mm"))
                 ' Tag carries the file's public id as a string, not the displayed filename.
-                item.Tag = CStr(f.PublicId)
+                item.Tag = f.PublicId
                 lstBidFiles.Items.Add(item)
             Next
         End If

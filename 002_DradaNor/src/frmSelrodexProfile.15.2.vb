@@ -32,7 +32,7 @@ Partial Public Class frmSelrodexProfile
 
         ' The button stays disabled while the request runs so a second click cannot send a
         ' duplicate save. Finally always enables it again.
-        CType(cmdStockSave, Control).Enabled = False
+        cmdStockSave.Enabled = False
         lblStockEditStatus.ForeColor = Drawing.Color.DimGray
         lblStockEditStatus.Text = "Saving..."
         Try
@@ -62,7 +62,7 @@ Partial Public Class frmSelrodexProfile
             lblStockEditStatus.ForeColor = Drawing.Color.Firebrick
             lblStockEditStatus.Text = "Save failed: " & ex.Message
         Finally
-            CType(cmdStockSave, Control).Enabled = True
+            cmdStockSave.Enabled = True
         End Try
     End Sub
     #End If
@@ -77,7 +77,7 @@ Partial Public Class frmSelrodexProfile
         If confirm <> DialogResult.Yes Then Return
         ' Copy the id before awaiting, because the reload can replace _selectedStock.
         Dim id = _selectedStock.PublicId
-        CType(cmdStockArchive, Control).Enabled = False
+        cmdStockArchive.Enabled = False
         lblStockEditStatus.ForeColor = Drawing.Color.DimGray
         lblStockEditStatus.Text = "Archiving..."
         Try
@@ -93,7 +93,7 @@ Partial Public Class frmSelrodexProfile
             lblStockEditStatus.ForeColor = Drawing.Color.Firebrick
             lblStockEditStatus.Text = "Archive failed: " & ex.Message
         Finally
-            CType(cmdStockArchive, Control).Enabled = True
+            cmdStockArchive.Enabled = True
         End Try
     End Sub
 
@@ -102,7 +102,7 @@ Partial Public Class frmSelrodexProfile
         If _client Is Nothing OrElse _selectedStock Is Nothing Then Return
         ' Copy the id before awaiting, because the reload can replace _selectedStock.
         Dim id = _selectedStock.PublicId
-        CType(cmdStockRestore, Control).Enabled = False
+        cmdStockRestore.Enabled = False
         lblStockEditStatus.ForeColor = Drawing.Color.DimGray
         lblStockEditStatus.Text = "Restoring..."
         Try
@@ -117,7 +117,7 @@ Partial Public Class frmSelrodexProfile
             lblStockEditStatus.ForeColor = Drawing.Color.Firebrick
             lblStockEditStatus.Text = "Restore failed: " & ex.Message
         Finally
-            CType(cmdStockRestore, Control).Enabled = True
+            cmdStockRestore.Enabled = True
         End Try
     End Sub
     #End If

@@ -127,7 +127,7 @@ Partial Public Class frmSelrodexProfile
 
         ' The button stays disabled across the await, so a second click cannot send a duplicate
         ' create while the first is still running. Finally turns it back on.
-        CType(cmdClientSave, Control).Enabled = False
+        cmdClientSave.Enabled = False
         lblClientEditStatus.ForeColor = Color.DimGray
         lblClientEditStatus.Text = "Saving..."
         Try
@@ -154,7 +154,7 @@ Partial Public Class frmSelrodexProfile
                 lblClientEditStatus.Text = "Save failed: " & ex.Message
             End Try
         Finally
-            CType(cmdClientSave, Control).Enabled = True
+            cmdClientSave.Enabled = True
         End Try
     End Sub
 
@@ -167,7 +167,7 @@ Partial Public Class frmSelrodexProfile
         ' The id is read before any await, so the archive call targets the client named in the
         ' dialog.
         Dim publicId As String = _selectedClient.PublicId
-        CType(cmdClientArchive, Control).Enabled = False
+        cmdClientArchive.Enabled = False
         lblClientEditStatus.ForeColor = Color.DimGray
         lblClientEditStatus.Text = "Archiving..."
         Try
@@ -187,7 +187,7 @@ Partial Public Class frmSelrodexProfile
                 lblClientEditStatus.Text = "Archive failed: " & ex.Message
             End Try
         Finally
-            CType(cmdClientArchive, Control).Enabled = True
+            cmdClientArchive.Enabled = True
         End Try
     End Sub
     #End If

@@ -22,7 +22,7 @@ Partial Public Class frmSelrodexProfile
             txtSupPhone.Text = ""
             txtSupWebsite.Text = ""
             txtSupPaymentTerms.Text = ""
-            numSupLeadTime.Value = CDec(0)
+            numSupLeadTime.Value = 0D
             txtSupNotes.Text = ""
             lblSupplierEditStatus.Text = ""
             cmdSupplierSave.Visible = True
@@ -104,7 +104,7 @@ Partial Public Class frmSelrodexProfile
             numEqYear.Value = Math.Max(numEqYear.Minimum, Math.Min(numEqYear.Maximum, CDec(DateTime.UtcNow.Year)))
             txtEqLocation.Text = ""
             SelectEqStatusInCombo("active")
-            numEqHours.Value = CDec(0)
+            numEqHours.Value = 0D
             txtEqNotes.Text = ""
             lblEquipmentEditStatus.Text = ""
             cmdEquipmentSave.Visible = True
@@ -127,7 +127,7 @@ Partial Public Class frmSelrodexProfile
         SelectEqStatusInCombo(If(eq.Status, "active"))
         ' Negative run totals show as 0, and totals above the control's Maximum show as that
         ' Maximum.
-        numEqHours.Value = Math.Max(CDec(0), Math.Min(numEqHours.Maximum, eq.HoursRunTotal))
+        numEqHours.Value = Math.Max(0D, Math.Min(numEqHours.Maximum, eq.HoursRunTotal))
         txtEqNotes.Text = If(eq.Notes, "")
         lblEquipmentEditStatus.Text = ""
 
@@ -568,9 +568,9 @@ Partial Public Class frmSelrodexProfile
                 chkJobHasReminder.Checked = False
                 dtpJobReminder.Value = DateTime.Today.AddDays(5)
                 dtpJobReminder.Enabled = False
-                numJobReminderOffset.Value = CDec(0)
-                numJobPriority.Value = CDec(0)
-                numJobRate.Value = CDec(0)
+                numJobReminderOffset.Value = 0D
+                numJobPriority.Value = 0D
+                numJobRate.Value = 0D
                 txtJobNotes.Text = ""
                 lblJobEditStatus.Text = ""
                 cmdJobSave.Visible = True
@@ -604,11 +604,11 @@ Partial Public Class frmSelrodexProfile
                 ' The offset is kept within 0..365 days and the priority within -1000..1000 before
                 ' reaching their controls.
                 numJobReminderOffset.Value = If(j.ReminderOffsetDays Is Nothing,
-                    CDec(0),
+                    0D,
                     Math.Max(0, Math.Min(365, j.ReminderOffsetDays.Value)))
                 numJobPriority.Value = Math.Max(-1000, Math.Min(1000, j.Priority))
                 ' The rate is stored in cents, so 12550 shows as 125.50.
-                numJobRate.Value = j.HourlyRateCents / CDec(100)
+                numJobRate.Value = j.HourlyRateCents / 100D
                 txtJobNotes.Text = If(j.Notes, "")
                 lblJobEditStatus.Text = ""
 

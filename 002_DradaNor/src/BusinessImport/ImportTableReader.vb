@@ -431,7 +431,7 @@ Namespace BusinessImport
             ' Bijective base 26. Index 27 gives n = 28: remainder 1 yields "B" and n becomes 1,
             ' then remainder 0 yields "A", giving "AB". Indexes below 0 return "".
             Dim s As String = "" : Dim n = index + 1
-            While n > 0 : Dim r = CInt((n - 1) Mod 26) : s = ChrW(Asc("A"c) + r) & s : n = CInt((n - 1) \ 26) : End While
+            While n > 0 : Dim r = (n - 1) Mod 26 : s = ChrW(Asc("A"c) + r) & s : n = (n - 1) \ 26 : End While
             Return s
         End Function
 
@@ -725,7 +725,7 @@ Namespace BusinessImport
             Do While i < s.Length
                 Dim b As Byte
                 ' An "=" not followed by two hex digits is kept as a literal character.
-                If s(i) = "="c AndAlso i + 2 < s.Length + 0 AndAlso i + 2 <= s.Length - 1 AndAlso
+                If s(i) = "="c AndAlso i + 2 < s.Length AndAlso
                    Byte.TryParse(s.Substring(i + 1, 2), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, b) Then
                     bytes.Add(b) : i += 3
                 Else
