@@ -5,9 +5,9 @@ Imports Selrodex.Business.Client.Models
 Partial Public Class frmSelrodexProfile
     Inherits Form
 
-#Region "WE4-6 team editing — change role + remove"
+#Region "Team editing — change role + remove"
 
-    ' WE4-6. Applies the selected member's role from the picker. Only
+    ' Applies the selected member's role from the picker. Only
     ' fires the API call when the selection is actually different from
     ' the member's current role — saves a round-trip for the common
     ' "accidentally clicked Apply" case. Tier gating (402) bubbles up
@@ -49,7 +49,7 @@ Partial Public Class frmSelrodexProfile
         End Try
     End Sub
 
-    ' WE4-6. Confirms + fires RemoveMember. After a successful removal
+    ' Confirms + fires RemoveMember. After a successful removal
     ' we reload the team list so the departing row drops off. 402 here
     ' is tone-aware — by the time the user can see the Remove button
     ' they've already seen the tier banner state, but the safety net
@@ -87,7 +87,7 @@ Partial Public Class frmSelrodexProfile
         End Try
     End Sub
 
-    ' WE4-6. Cancel a pending invite. Separate endpoint from the
+    ' Cancel a pending invite. Separate endpoint from the
     ' normal member remove (pending invites aren't members yet).
     Private Async Sub cmdMemberCancelInvite_Click(sender As Object, e As EventArgs) _
         Handles cmdMemberCancelInvite.Click
@@ -117,16 +117,16 @@ Partial Public Class frmSelrodexProfile
 
 #End Region
 
-#Region "WE4-4 / 4v phase E1+F1 — jobs tab data load + display (flat Jobs tab)"
+#Region "Jobs tab data load + display (flat Jobs tab)"
 
-    ' WE4-4. Re-fires the /jobs call with the spin filters. Doesn't
+    ' Re-fires the /jobs call with the spin filters. Doesn't
     ' cache because the call is cheap + filters change constantly.
     Private Async Sub cmdRefreshJobs_Click(sender As Object, e As EventArgs) _
         Handles cmdRefreshJobs.Click
         Await ReloadJobsAsync()
     End Sub
 
-    ' WE4-4. Filter toggles reload the flat jobs list so the checkbox
+    ' Filter toggles reload the flat jobs list so the checkbox
     ' feels immediate.
     Private Async Sub chkJobsShowCompleted_CheckedChanged(sender As Object, e As EventArgs) _
         Handles chkJobsShowCompleted.CheckedChanged
@@ -135,7 +135,7 @@ Partial Public Class frmSelrodexProfile
         Await ReloadJobsAsync()
     End Sub
 
-    ' WE4-4 — see chkJobsShowCompleted_CheckedChanged.
+    ' See chkJobsShowCompleted_CheckedChanged.
     Private Async Sub chkJobsShowCancelled_CheckedChanged(sender As Object, e As EventArgs) _
         Handles chkJobsShowCancelled.CheckedChanged
         Await ReloadJobsAsync()
@@ -161,7 +161,7 @@ Partial Public Class frmSelrodexProfile
 
             ' Initial render from State.Account.
             BindAccount(_client.State.Account)
-            ' 4v phase B+E3 — build the feedback category radios + load
+            ' Build the feedback category radios + load
             ' Show Feedback add-on gate.
             InitFeedbackTab()
             ' This runs before the SelectedIndexChanged handler is attached, so a tab switch made
@@ -174,12 +174,12 @@ Partial Public Class frmSelrodexProfile
             AddHandler tabs.SelectedIndexChanged, AddressOf OnTabChanged
             AddHandler SelrodexBusinessIntegrationBridge.AccountChanged, AddressOf OnBridgeAccountChanged
 
-            ' Phase 4 — Job Notifications summary card is part of the Account
+            ' The Job Notifications summary card is part of the Account
             ' tab. Render once on load so the user sees counts immediately
             ' without needing to click into the Job Notifications menu item.
             RefreshJobNotificationsCard()
 
-            ' Item 9 — kick off the support-credits fetch once so the
+            ' Kick off the support-credits fetch once so the
             ' warning banner can render instantly on subsequent
             ' SelectedIndexChanged without re-hitting the server. Runs
             ' in background; the next LoadCurrentTabAsync run picks up

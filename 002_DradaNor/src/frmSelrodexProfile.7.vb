@@ -246,7 +246,7 @@ Partial Public Class frmSelrodexProfile
     End Sub
 
 
-#Region "Suppliers tab (Phase 2.5 entities + Phase 2.5c read path)"
+#Region "Suppliers tab"
 
     ' -------- Navigation / filters --------------------------------------------------
 

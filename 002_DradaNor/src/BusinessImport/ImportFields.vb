@@ -708,7 +708,7 @@ Namespace BusinessImport
 
 #End Region
 
-#Region "Related records (phase 1)"
+#Region "Related records"
 
         ''' <summary>Legal-word noise stripped before comparing company/person names.</summary>
         Private ReadOnly NameNoise() As String = {"pty", "ltd", "limited", "proprietary",
@@ -756,7 +756,7 @@ Namespace BusinessImport
 
 #End Region
 
-#Region "Material matching (phase 1)"
+#Region "Material matching"
 
         ''' <summary>Common words used in spreadsheets mapped to canonical material
         ''' slugs. A word is only used when its slug is among the available ones.</summary>

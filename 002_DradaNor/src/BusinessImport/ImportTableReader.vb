@@ -21,7 +21,7 @@ Namespace BusinessImport
     ''' always read from the OpenXML parts, with no Excel needed for .xlsx.</remarks>
     Public Module ImportTableReader
 
-        ''' <summary>Tier 1: hard row cap. 20k plenty for an intake, cuts junk lines in huge+ files.</summary>
+        ''' <summary>Hard row cap. 20k plenty for an intake, cuts junk lines in huge+ files.</summary>
         Public Const MaxRows As Integer = 20000
 
         ''' <summary>Column count of an OpenXML worksheet (A..XFD); a ref past it is not a real cell.</summary>
@@ -76,7 +76,7 @@ Namespace BusinessImport
             ' Set here, after dispatch, so the workbook reports the caller's path even when
             ' ReadXlsViaExcel read a temporary .xlsx.
             wb.Path = path
-            ' Tier 2: tell the importer where the header row is LIKELY to be on each sheet
+            ' Tell the importer where the header row is LIKELY to be on each sheet
             ' (it doesn't pick/fix anything, analysing happens at the intake level).
             For Each sh In wb.Sheets : sh.HeaderRow = GuessHeaderRow(sh) : Next
             Return wb
