@@ -1,6 +1,0 @@
-Imports SButton
-
-Partial Class frmSelrodexProfile
-    Inherits System.Windows.Forms.Form
-
-End Class

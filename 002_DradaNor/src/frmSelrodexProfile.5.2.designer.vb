@@ -1,4 +1,0 @@
-Partial Class frmSelrodexProfile
-    Inherits System.Windows.Forms.Form
-
-End Class
