@@ -586,13 +586,15 @@ Public Class frmPostQuoteRequest
         Try
             Dim isEdit = Not String.IsNullOrEmpty(EditingPublicId)
             ShowStatus(If(isEdit, "Saving changes...", "Posting request..."))
+            Dim currency = txtCurrency.Text.Trim().ToUpperInvariant()
+            If currency.Length = 0 Then currency = "AUD"
             Dim createdRequest As QuoteRequestDto
             If isEdit Then
                 createdRequest = Await _client.Marketplace.Requests.UpdateAsync(
                     EditingPublicId,
                     title,
                     description,
-                    If(txtCurrency.Text.Trim().Length = 0, "AUD", txtCurrency.Text.Trim().ToUpperInvariant()),
+                    currency,
                     budgetMinCents,
                     budgetMaxCents,
                     deadlineUtc,
@@ -612,7 +614,7 @@ Public Class frmPostQuoteRequest
                 createdRequest = Await _client.Marketplace.Requests.CreateAsync(
                     title,
                     description,
-                    If(txtCurrency.Text.Trim().Length = 0, "AUD", txtCurrency.Text.Trim().ToUpperInvariant()),
+                    currency,
                     budgetMinCents,
                     budgetMaxCents,
                     deadlineUtc,

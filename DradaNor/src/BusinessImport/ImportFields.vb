@@ -462,9 +462,10 @@ Namespace BusinessImport
             If fm.Success Then
                 If fm.Groups(1).Success Then
                     ' WHOLE + FRACTION: whole 1/2 = 1.5
-                    If Decimal.Parse(fm.Groups(3).Value, CultureInfo.InvariantCulture) = 0D Then Return False
+                    Dim den = Decimal.Parse(fm.Groups(3).Value, CultureInfo.InvariantCulture)
+                    If den = 0D Then Return False
                     n = Decimal.Parse(fm.Groups(1).Value, CultureInfo.InvariantCulture) _
-                      + (Decimal.Parse(fm.Groups(2).Value, CultureInfo.InvariantCulture) / Decimal.Parse(fm.Groups(3).Value, CultureInfo.InvariantCulture))
+                      + (Decimal.Parse(fm.Groups(2).Value, CultureInfo.InvariantCulture) / den)
                 Else
                     ' BARE FRACTION: 3/4 = 0.75
                     Dim den = Decimal.Parse(fm.Groups(5).Value, CultureInfo.InvariantCulture)
